@@ -1,0 +1,6 @@
+''' <summary>
+''' Read-only text window; the caller fills txtDetail before showing it.
+''' </summary>
+Public Class frmExceptionDetail
+
+End Class
