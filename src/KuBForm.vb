@@ -1190,6 +1190,63 @@ OutSub:
         Return MessageReturn
     End Function
 
+    ''' <summary> Build KuB </summary>
+    ''' <returns>True if the cube is built</returns>
+    ''' <remarks> Lays the pivot fields out from ColumnsSettings and FilterSettings </remarks>
+
+    Public Function BuildKuB() As Boolean
+        Dim FlagBuild As Boolean = False
+        ' Without a query result the query runs first; its failure stops the build.
+        If KuBData.Columns.Count = 0 Then
+            If Not ExecuteQuery() Then Return False
+        End If
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            Call OpenBuildCubeDialog()
+            DontAreaChange = True
+            DontFilterChange = True
+            Me.KuB.BeginUpdate()
+            Me.KuB.Fields.Clear()
+            Me.KuB.DataSource = KuBData
+            For Each Dr As DataRow In ColumnsSettings.Rows
+                Dim Fld As New PivotGridField(CStr(Dr.Item(0)), CType(Dr.Item(2), PivotArea))
+                Fld.AreaIndex = CInt(Dr.Item(3))
+                Fld.Caption = CStr(Dr.Item(4))
+                Fld.GroupInterval = CType(Dr.Item(5), PivotGroupInterval)
+                Fld.SummaryType = CType(Dr.Item("SummaryType"), PivotSummaryType)
+                Dim FormatId As FormatTypeEnum = CType(Dr.Item("CellFormatType"), FormatTypeEnum)
+                Fld.CellFormat.FormatType = FormatTypeCustom.FormatTypeConversion(FormatId)
+                Fld.CellFormat.FormatString = FormatTypeCustom.FormatString(FormatId)
+                Fld.ValueFormat.FormatType = Fld.CellFormat.FormatType
+                Fld.ValueFormat.FormatString = Fld.CellFormat.FormatString
+                Me.KuB.Fields.Add(Fld)
+
+                ' Saved filters are keyed by caption and hold the included values.
+                Dim Filters As New DataView(FilterSettings)
+                Filters.RowFilter = "field_name='" & Fld.Caption.Replace("'", "''") & "'"
+                If Filters.Count > 0 Then
+                    Dim Values(Filters.Count - 1) As Object
+                    For i As Integer = 0 To Filters.Count - 1
+                        Values(i) = Filters(i).Item("filter_value")
+                    Next
+                    Fld.FilterValues.SetValues(Values, PivotFilterType.Included, False)
+                End If
+                Filters.Dispose()
+            Next
+            Me.KuB.EndUpdate()
+            ChangeChartType()
+            FlagBuild = True
+        Catch ex As Exception
+            ExceptionMessageBox.Show(ex)
+        Finally
+            DontAreaChange = False
+            DontFilterChange = False
+            CloseWaitDialog()
+            Me.Cursor = Cursors.Arrow
+        End Try
+        Return FlagBuild
+    End Function
+
 #End Region
 
 #Region "Connection String"

@@ -1,0 +1,43 @@
+Imports System.Reflection
+
+''' <summary>
+''' Answers the modal windows that the code under test opens, as a user would, and records what
+''' they said: message boxes by the button with the given text, the error box with OK, and any
+''' other modal form through OnForm.
+''' </summary>
+Public Class DialogWatcher
+    Implements IDisposable
+
+    Private WithEvents Tick As New Timer With {.Interval = 50}
+    Public ReadOnly Messages As New List(Of String)
+    Public ReadOnly Errors As New List(Of String)
+    Public Answer As String = "OK"
+    Public OnForm As Action(Of Form)
+
+    Public Sub New()
+        Tick.Start()
+    End Sub
+
+    Private Sub Tick_Tick(sender As Object, e As EventArgs) Handles Tick.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If Not f.Visible OrElse Not f.Modal Then Continue For
+            Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
+            Dim text = f.GetType().GetField("msgbox_text", flags)
+            If text IsNot Nothing Then
+                Messages.Add(CStr(text.GetValue(f)))
+                Dim buttons = CType(f.GetType().GetField("buttons", flags).GetValue(f), Button())
+                buttons.First(Function(b) b IsNot Nothing AndAlso b.Text.Replace("&", "") = Answer).PerformClick()
+            ElseIf TypeOf f Is SoftKuB2.frmExceptionMessageBox Then
+                Errors.Add(CType(f, SoftKuB2.frmExceptionMessageBox).lblMessageText.Text)
+                f.Close()
+            ElseIf OnForm IsNot Nothing Then
+                OnForm(f)
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Tick.Stop()
+        Tick.Dispose()
+    End Sub
+End Class
