@@ -647,18 +647,18 @@ Namespace DevExpress.XtraPivotGrid
         ''' <summary>Refills the chart table; row totals never, column (grand) totals as OptionsChartDataSource says.</summary>
         Private Sub FillChart()
             _chartTable.Rows.Clear()
-            Dim oc = OptionsChartDataSource, nd = Math.Max(1, _dataFields.Count)
-            For ri = 0 To _rowItems.Count - 1
-                Dim r = _rowItems(ri)
-                If r.Kind <> 0 AndAlso _rowFields.Count > 0 Then Continue For
-                For ci = 0 To _colItems.Count - 1
-                    Dim c = _colItems(ci)
+            Dim oc = OptionsChartDataSource, nd = Math.Max(1, _dataFields.Count), byCols = oc.ProvideDataByColumns
+            ' The argument axis is the outer loop, so the arguments come in header order.
+            For a = 0 To If(byCols, _rowItems.Count, _colItems.Count) - 1
+                For b = 0 To If(byCols, _colItems.Count, _rowItems.Count) - 1
+                    Dim ri = If(byCols, a, b), ci = If(byCols, b, a), r = _rowItems(ri), c = _colItems(ci)
+                    If r.Kind <> 0 AndAlso _rowFields.Count > 0 Then Continue For
                     If _colFields.Count > 0 AndAlso ((c.Kind = 1 AndAlso Not oc.ProvideColumnTotals) OrElse (c.Kind = 2 AndAlso Not oc.ProvideColumnGrandTotals)) Then Continue For
                     For d = 0 To _dataFields.Count - 1
                         Dim v = _cells(ri, ci * nd + d)
                         If Not IsNumber(v) Then Continue For
                         Dim suffix = If(_dataFields.Count > 1, " | " & _dataFields(d).Caption, "")
-                        If oc.ProvideDataByColumns Then
+                        If byCols Then
                             _chartTable.Rows.Add(c.Text & suffix, r.Text, Convert.ToDouble(v))
                         Else
                             _chartTable.Rows.Add(r.Text & suffix, c.Text, Convert.ToDouble(v))

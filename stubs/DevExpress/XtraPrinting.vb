@@ -219,26 +219,34 @@ Namespace DevExpress.XtraPrinting
             Return pages
         End Function
 
-        ''' <summary>The control drawn at its size, or at its preferred size when that is larger.</summary>
+        ''' <summary>The control drawn whole: at its preferred (content) size when it gives one, else at its size.</summary>
         Private Shared Function Snapshot(ByVal c As System.Windows.Forms.Control) As Bitmap
             Dim pref = c.GetPreferredSize(Size.Empty)
             Dim target As New Size(Math.Max(c.Width, pref.Width), Math.Max(c.Height, pref.Height))
             If target.Width < 1 OrElse target.Height < 1 Then Return New Bitmap(1, 1)
-            If target = c.Size Then Return Draw(c)
-            Dim parent = c.Parent, dock = c.Dock, bounds = c.Bounds
-            Dim sc = TryCast(c, ScrollableControl), scroll = If(sc Is Nothing, Point.Empty, sc.AutoScrollPosition)
-            If parent IsNot Nothing Then parent.SuspendLayout()
-            Try
-                c.Dock = DockStyle.None
-                c.Size = target
-                If sc IsNot Nothing Then sc.AutoScrollPosition = Point.Empty
-                Return Draw(c)
-            Finally
-                c.Dock = dock
-                c.Bounds = bounds
-                If parent IsNot Nothing Then parent.ResumeLayout(True)
-                If sc IsNot Nothing Then sc.AutoScrollPosition = New Point(-scroll.X, -scroll.Y)
-            End Try
+            Dim shot As Bitmap
+            If target = c.Size Then
+                shot = Draw(c)
+            Else
+                Dim parent = c.Parent, dock = c.Dock, bounds = c.Bounds
+                Dim sc = TryCast(c, ScrollableControl), scroll = If(sc Is Nothing, Point.Empty, sc.AutoScrollPosition)
+                If parent IsNot Nothing Then parent.SuspendLayout()
+                Try
+                    c.Dock = DockStyle.None
+                    c.Size = target
+                    If sc IsNot Nothing Then sc.AutoScrollPosition = Point.Empty
+                    shot = Draw(c)
+                Finally
+                    c.Dock = dock
+                    c.Bounds = bounds
+                    If parent IsNot Nothing Then parent.ResumeLayout(True)
+                    If sc IsNot Nothing Then sc.AutoScrollPosition = New Point(-scroll.X, -scroll.Y)
+                End Try
+            End If
+            If pref.Width < 1 OrElse pref.Height < 1 OrElse pref = target Then Return shot
+            Using shot
+                Return shot.Clone(New Rectangle(Point.Empty, pref), shot.PixelFormat)
+            End Using
         End Function
 
         ''' <summary>DrawToBitmap of the control, then of each child over it (some runtimes leave children out).</summary>

@@ -1,3 +1,4 @@
+Imports System.Drawing
 Imports SoftKuB2
 
 ''' <summary> The main window as the program starts it: ribbon, themes, recent files (J1). </summary>
@@ -23,6 +24,11 @@ Public Class MainWindowTests
         Return all
     End Function
 
+    ''' <summary> A left click at a point of a control, as the mouse gives it. </summary>
+    Public Shared Sub UserClick(c As Control, at As Point)
+        GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {New MouseEventArgs(MouseButtons.Left, 1, at.X, at.Y, 0)})
+    End Sub
+
     <Fact>
     Public Sub StartShowsRibbonThemeMenuAndRecentFiles()
         Dim mru = Path.Combine(WorkFunctions.getPathToAppData().Replace("\", "/"), "RibbonMRUFiles.ini")
@@ -41,6 +47,78 @@ Public Class MainWindowTests
         Assert.True(labels.Single(Function(l) l.Text = "b.sfcb").Checked)
         Assert.False(main.btnSave.Enabled)
         Assert.Empty(Watcher.Errors)
+    End Sub
+
+
+    <Fact>
+    Public Sub NewDocumentsAreNumberedAndOpenOnTheFirstTab()
+        Dim main = StartMain()
+        main.btnNew.PerformClick()
+        main.btnNew.PerformClick()
+        Application.DoEvents()
+        Assert.Equal({"New Document 1", "New Document 2"}, main.MdiChildren.Select(Function(f) f.Text).OrderBy(Function(t) t).ToArray())
+        Dim doc = CType(main.ActiveMdiChild, KuBForm)
+        Assert.Equal(0, doc.ActiveTab)
+        ' The active document enables the document commands and carries its settings to the ribbon.
+        Assert.True(main.btnSave.Enabled)
+        Assert.True(main.btnChartView.Checked)
+        Assert.False(main.btnMovePrev.Enabled)
+        Assert.Empty(Watcher.Errors)
+    End Sub
+
+    <Fact>
+    Public Sub RecentFilesKeepOrderPinsAndSurviveARestart()
+        Dim mru = Path.Combine(WorkFunctions.getPathToAppData().Replace("\", "/"), "RibbonMRUFiles.ini")
+        ' Nine entries, the oldest pinned: a tenth drops the oldest unpinned one.
+        File.WriteAllLines(mru, Enumerable.Range(1, 9).Select(Function(i) String.Format("/data/f{0}.sfcb,{1}", i, i = 1)))
+        Dim main = StartMain()
+        Dim labels = RecentLabels(main)
+        Assert.Equal(9, labels.Count)
+        ' A click opens the file (here a missing one, which says so) and moves it to the top.
+        Watcher.Answer = "OK"
+        UserClick(labels.Single(Function(l) l.Text = "f5.sfcb"), New Point(10, 5))
+        Application.DoEvents()
+        Assert.NotEmpty(Watcher.Messages)
+        main.Close()
+        Dim lines = File.ReadAllLines(mru)
+        Assert.Equal(9, lines.Length)
+        Assert.Equal("/data/f5.sfcb,False", lines.Last())
+        Assert.Equal("/data/f1.sfcb,True", lines.First())
+
+        SoftKuB2.My.MyProject.Forms.MDIForm = Nothing
+        main = StartMain()
+        labels = RecentLabels(main)
+        Assert.Equal("&1", labels.Single(Function(l) l.Text = "f5.sfcb").Caption)
+        Assert.True(labels.Single(Function(l) l.Text = "f1.sfcb").Checked)
+    End Sub
+
+    <Fact>
+    Public Sub ExamplesPageShowsOneButtonPerExample()
+        Dim folder = Path.Combine(Application.StartupPath, "Examples")
+        Directory.CreateDirectory(folder)
+        File.WriteAllText(Path.Combine(folder, "Sales.sfcb"), "")
+        Try
+            Dim main = StartMain()
+            Assert.True(main.FavTab.Visible)
+            Assert.Equal("Sales", main.btnSample1.Caption)
+            Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Always, main.btnSample1.Visibility)
+            Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Never, main.btnSample2.Visibility)
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ThemeClickChangesSkinCheckAndSetting()
+        Dim main = StartMain()
+        Dim other = Enumerable.Range(0, main.SubTheme.ItemLinks.Count).Select(Function(i) main.SubTheme.ItemLinks(i).Item).First(Function(t) t.Caption <> "Office 2013")
+        other.PerformClick()
+        Assert.Equal(other.Caption, main.defaultLookAndFeel1.LookAndFeel.SkinName)
+        Assert.Equal(other.Caption, SoftKuB2.My.Settings.Theme)
+        Assert.True(CType(other, DevExpress.XtraBars.BarCheckItem).Checked)
+        main.Close()
+        Assert.Equal(other.Caption, SoftKuB2.My.Settings.SkinName)
+        SoftKuB2.My.Settings.Theme = "Office 2013"
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
