@@ -553,6 +553,12 @@ Namespace DevExpress.XtraEditors
             Arrange()
         End Sub
 
+        ' A resize made while layout was suspended is laid out once the control exists.
+        Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
+            MyBase.OnHandleCreated(e)
+            PerformLayout()
+        End Sub
+
         Public Property Horizontal As Boolean
             Get
                 Return _horizontal

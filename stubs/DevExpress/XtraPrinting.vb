@@ -3,7 +3,6 @@
 Namespace DevExpress.XtraPrinting
 
     Public Enum PrintingSystemCommand
-        None
         ClosePreview
         Customize
         DocumentMap

@@ -41,3 +41,39 @@ Public Class DialogWatcher
         Tick.Dispose()
     End Sub
 End Class
+
+''' <summary>
+''' A test that runs the program's main window as the program creates it, with a watcher for its
+''' dialogs; on disposal it closes the window, answering No to any "save the document?" question.
+''' </summary>
+Public MustInherit Class ProgramTest
+    Implements IDisposable
+
+    Public Const TestDsn As String = "DSN=SoftKuB2Test"
+    Protected ReadOnly Watcher As New DialogWatcher
+
+    Public Shared Function StartMain() As SoftKuB2.MDIForm
+        Dim main = SoftKuB2.My.MyProject.Forms.MDIForm
+        main.Show()
+        Application.DoEvents()
+        Return main
+    End Function
+
+    ''' <summary> A new document from the ribbon, connected to the test database. </summary>
+    Public Shared Function ConnectedDocument(main As SoftKuB2.MDIForm, sql As String) As SoftKuB2.KuBForm
+        main.btnNew.PerformClick()
+        Dim doc = CType(main.ActiveMdiChild, SoftKuB2.KuBForm)
+        doc.ConnectionString = TestDsn
+        Assert.True(doc.ConnectionRefresh())
+        doc.MySql.Text = sql
+        Return doc
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Watcher.Answer = "No"
+        SoftKuB2.My.MyProject.Forms.MDIForm.Close()
+        SoftKuB2.My.MyProject.Forms.MDIForm = Nothing
+        Application.DoEvents()
+        Watcher.Dispose()
+    End Sub
+End Class

@@ -3,16 +3,7 @@ Imports SoftKuB2
 
 ''' <summary> The main window as the program starts it: ribbon, themes, recent files (J1). </summary>
 Public Class MainWindowTests
-    Implements IDisposable
-
-    Private ReadOnly Watcher As New DialogWatcher
-
-    Public Shared Function StartMain() As MDIForm
-        Dim main = SoftKuB2.My.MyProject.Forms.MDIForm
-        main.Show()
-        Application.DoEvents()
-        Return main
-    End Function
+    Inherits ProgramTest
 
     Public Shared Function RecentLabels(main As MDIForm) As List(Of DevExpress.XtraBars.Ribbon.AppMenuFileLabel)
         Dim all As New List(Of DevExpress.XtraBars.Ribbon.AppMenuFileLabel)
@@ -121,9 +112,4 @@ Public Class MainWindowTests
         SoftKuB2.My.Settings.Theme = "Office 2013"
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Watcher.Dispose()
-        SoftKuB2.My.MyProject.Forms.MDIForm.Close()
-        SoftKuB2.My.MyProject.Forms.MDIForm = Nothing
-    End Sub
 End Class
