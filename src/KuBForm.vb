@@ -397,6 +397,10 @@ Partial Public Class KuBForm
                 InstructionSettings = KuBSet.Tables("InstructionSettings")
             End If
 
+            ' Only removed when it is the last column.
+            If ColumnsSettings.Columns(ColumnsSettings.Columns.Count - 1).ColumnName = "field_absolute_index" Then
+                ColumnsSettings.Columns.Remove("field_absolute_index")
+            End If
             ' Upgrades older files. Positions 4 and 5 assume exactly four columns existed before.
             ' Alias defaults to the field name and the group interval to 0.
             If ColumnsSettings.Columns.Count < 6 Then
@@ -421,10 +425,6 @@ Partial Public Class KuBForm
                 For i As Integer = 0 To ColumnsSettings.Rows.Count - 1
                     ColumnsSettings.Rows(i).Item("SummaryType") = PivotSummaryType.Sum
                 Next
-            End If
-            ' Only removed when it is the last column.
-            If ColumnsSettings.Columns(ColumnsSettings.Columns.Count - 1).ColumnName = "field_absolute_index" Then
-                ColumnsSettings.Columns.Remove("field_absolute_index")
             End If
 
             ' Catches a file whose column count passed the checks above without having a

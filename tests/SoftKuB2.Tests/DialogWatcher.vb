@@ -69,7 +69,7 @@ Public MustInherit Class ProgramTest
         Return doc
     End Function
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
         Watcher.Answer = "No"
         SoftKuB2.My.MyProject.Forms.MDIForm.Close()
         SoftKuB2.My.MyProject.Forms.MDIForm = Nothing
