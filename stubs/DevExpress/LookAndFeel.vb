@@ -51,9 +51,8 @@ Namespace DevExpress.Skins
         End Property
 
         Friend Sub ApplyToOpenForms()
-            For Each f In Application.OpenForms.Cast(Of Form)().ToList()
-                Dim rf = TryCast(f, DevExpress.XtraBars.Ribbon.RibbonForm)
-                If rf IsNot Nothing Then ApplyTo(rf)
+            For Each f In Application.OpenForms.OfType(Of DevExpress.XtraBars.Ribbon.RibbonForm)().ToList()
+                ApplyTo(f)
                 For Each child In f.MdiChildren.OfType(Of DevExpress.XtraBars.Ribbon.RibbonForm)()
                     ApplyTo(child)
                 Next

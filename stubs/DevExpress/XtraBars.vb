@@ -26,13 +26,11 @@ Namespace DevExpress.XtraBars
     Public Class ItemClickEventArgs
         Inherits EventArgs
 
-        Public Sub New(ByVal item As BarItem, ByVal link As BarItemLink)
+        Public Sub New(ByVal item As BarItem)
             Me.Item = item
-            Me.Link = link
         End Sub
 
         Public ReadOnly Property Item As BarItem
-        Public ReadOnly Property Link As BarItemLink
     End Class
 
     Public Delegate Sub ItemClickEventHandler(ByVal sender As Object, ByVal e As ItemClickEventArgs)
@@ -141,6 +139,7 @@ Namespace DevExpress.XtraBars
         Private _largeImageIndex As Integer = -1
         Private _glyph As Image
         Private _largeGlyph As Image
+        Private _alignment As BarItemLinkAlignment
 
         ''' <summary>The tool strip items that show this item; they are updated when it changes.</summary>
         Friend ReadOnly Views As New List(Of ToolStripItem)
@@ -151,8 +150,17 @@ Namespace DevExpress.XtraBars
         Public Property Name As String
         Public Property Id As Integer
         Public Property CategoryGuid As Guid
-        Public Property Alignment As BarItemLinkAlignment
         Public Property RibbonStyle As DevExpress.XtraBars.Ribbon.RibbonItemStyles
+
+        Public Property Alignment As BarItemLinkAlignment
+            Get
+                Return _alignment
+            End Get
+            Set(ByVal value As BarItemLinkAlignment)
+                _alignment = value
+                OnChanged()
+            End Set
+        End Property
 
         Public Property Caption As String
             Get
@@ -238,15 +246,11 @@ Namespace DevExpress.XtraBars
 
         ''' <summary>Clicks the item as a user does through one of its links.</summary>
         Public Sub PerformClick()
-            If _enabled Then OnClick(Nothing)
+            If _enabled Then OnClick()
         End Sub
 
-        Friend Sub Click(ByVal link As BarItemLink)
-            If _enabled Then OnClick(link)
-        End Sub
-
-        Protected Overridable Sub OnClick(ByVal link As BarItemLink)
-            RaiseEvent ItemClick(Me, New ItemClickEventArgs(Me, link))
+        Protected Overridable Sub OnClick()
+            RaiseEvent ItemClick(Me, New ItemClickEventArgs(Me))
         End Sub
 
         ''' <summary>Shows the item's new state in all of its links at once.</summary>
@@ -287,7 +291,7 @@ Namespace DevExpress.XtraBars
             End Get
         End Property
 
-        Protected Overrides Sub OnClick(ByVal link As BarItemLink)
+        Protected Overrides Sub OnClick()
             If ButtonStyle = BarButtonStyle.Check Then
                 If GroupIndex = 0 Then
                     Down = Not Down
@@ -300,7 +304,7 @@ Namespace DevExpress.XtraBars
                     End If
                 End If
             End If
-            MyBase.OnClick(link)
+            MyBase.OnClick()
         End Sub
     End Class
 
@@ -323,7 +327,7 @@ Namespace DevExpress.XtraBars
                 If _checked = value Then Return
                 _checked = value
                 OnChanged()
-                RaiseEvent CheckedChanged(Me, New ItemClickEventArgs(Me, Nothing))
+                RaiseEvent CheckedChanged(Me, New ItemClickEventArgs(Me))
             End Set
         End Property
 
@@ -333,9 +337,9 @@ Namespace DevExpress.XtraBars
             End Get
         End Property
 
-        Protected Overrides Sub OnClick(ByVal link As BarItemLink)
+        Protected Overrides Sub OnClick()
             Checked = Not Checked
-            MyBase.OnClick(link)
+            MyBase.OnClick()
         End Sub
     End Class
 
@@ -425,11 +429,10 @@ Namespace DevExpress.XtraBars
 
     Friend Class ViewInfo
         Public Item As BarItem
-        Public Link As BarItemLink
         Public Ribbon As DevExpress.XtraBars.Ribbon.RibbonControl
         Public Kind As ViewKind
-        ''' <summary>Run before the click, e.g. to close the popup the view sits in.</summary>
-        Public BeforeClick As Action
+        ''' <summary>Kept at the strip's right end whatever the item's alignment (the page header links).</summary>
+        Public AtRight As Boolean
     End Class
 
     ''' <summary>Makes and updates the tool strip items that show bar item links.</summary>
@@ -451,10 +454,9 @@ Namespace DevExpress.XtraBars
             Else
                 v = New ToolStripButton()
             End If
-            v.Tag = New ViewInfo With {.Item = item, .Link = link, .Ribbon = ribbon, .Kind = kind}
+            v.Tag = New ViewInfo With {.Item = item, .Ribbon = ribbon, .Kind = kind}
             v.ImageScaling = ToolStripItemImageScaling.None
             If kind = ViewKind.Large AndAlso HasLargeImage(item) Then v.TextImageRelation = TextImageRelation.ImageAboveText
-            If kind <> ViewKind.Menu AndAlso item.Alignment = BarItemLinkAlignment.Right Then v.Alignment = ToolStripItemAlignment.Right
             If Not (TypeOf item Is BarSubItem OrElse gallery IsNot Nothing OrElse TypeOf v Is ToolStripLabel) Then
                 AddHandler v.Click, AddressOf ViewClick
             End If
@@ -465,9 +467,7 @@ Namespace DevExpress.XtraBars
         End Function
 
         Private Sub ViewClick(ByVal sender As Object, ByVal e As EventArgs)
-            Dim info = DirectCast(DirectCast(sender, ToolStripItem).Tag, ViewInfo)
-            If info.BeforeClick IsNot Nothing Then info.BeforeClick()
-            info.Item.Click(info.Link)
+            DirectCast(DirectCast(sender, ToolStripItem).Tag, ViewInfo).Item.PerformClick()
         End Sub
 
         Private Function HasLargeImage(ByVal item As BarItem) As Boolean
@@ -506,14 +506,19 @@ Namespace DevExpress.XtraBars
             Dim info = DirectCast(v.Tag, ViewInfo)
             Dim item = info.Item
             v.Text = If(v.TextImageRelation = TextImageRelation.ImageAboveText, TwoLines(item.Caption), item.Caption)
-            v.ToolTipText = item.Caption
             v.Enabled = item.Enabled
+            If info.Kind <> ViewKind.Menu Then
+                v.Alignment = If(info.AtRight OrElse item.Alignment = BarItemLinkAlignment.Right, ToolStripItemAlignment.Right, ToolStripItemAlignment.Left)
+            End If
             v.Available = item.IsVisible
             v.Image = ItemImage(info)
             If v.Image IsNot Nothing AndAlso info.Kind <> ViewKind.Menu AndAlso item.RibbonStyle = DevExpress.XtraBars.Ribbon.RibbonItemStyles.SmallWithoutText Then
                 v.DisplayStyle = ToolStripItemDisplayStyle.Image
+                v.ToolTipText = item.Caption
             Else
                 v.DisplayStyle = ToolStripItemDisplayStyle.ImageAndText
+                v.AutoToolTip = False
+                v.ToolTipText = ""
             End If
             If TypeOf v Is ToolStripButton Then DirectCast(v, ToolStripButton).Checked = item.IsChecked
             If TypeOf v Is ToolStripMenuItem Then DirectCast(v, ToolStripMenuItem).Checked = item.IsChecked
@@ -529,7 +534,7 @@ Namespace DevExpress.XtraBars
             Dim strip = v.Owner
             If strip Is Nothing Then Return
             If TypeOf strip.Parent Is DevExpress.XtraBars.Ribbon.GroupPanel Then DirectCast(strip.Parent, DevExpress.XtraBars.Ribbon.GroupPanel).Fit()
-            ' The status bar's progress text must show while the UI thread is busy with the work it announces.
+            ' The status bar's progress text shows at once, before the work it announces goes on.
             If info.Kind = ViewKind.Status AndAlso strip.IsHandleCreated AndAlso strip.Visible Then
                 strip.PerformLayout()
                 strip.Refresh()
@@ -641,10 +646,10 @@ Namespace DevExpress.XtraBars.Ribbon
     Public Class RibbonForm
         Inherits Form
 
+        Private _loading As Boolean
+
         Public Sub New()
         End Sub
-
-        Private _loading As Boolean
 
         Public Property Ribbon As RibbonControl
         Public Property StatusBar As RibbonStatusBar
@@ -840,6 +845,7 @@ Namespace DevExpress.XtraBars.Ribbon
             _appButton.Font = New Font(_header.Font, FontStyle.Bold)
             _appButton.ForeColor = Color.White
             _appButton.BackColor = Color.FromArgb(43, 87, 154)
+            _appButton.AutoToolTip = False
             _appButton.Available = False
             _header.Items.Add(_appButton)
             _tabs.Dock = DockStyle.Fill
@@ -891,6 +897,7 @@ Namespace DevExpress.XtraBars.Ribbon
                 _appMenu = value
                 _appButton.DropDown = If(value Is Nothing, Nothing, value.Popup)
                 _appButton.Available = value IsNot Nothing
+                _header.Visible = value IsNot Nothing OrElse _header.Items.Count > 1
             End Set
         End Property
 
@@ -943,7 +950,9 @@ Namespace DevExpress.XtraBars.Ribbon
             Next
             ' Right-aligned items are laid out from the right edge: the first one is the rightmost.
             For Each link In PageHeaderItemLinks.Reverse()
-                AddView(_header.Items, link, ViewKind.Small).Alignment = ToolStripItemAlignment.Right
+                Dim v = AddView(_header.Items, link, ViewKind.Small)
+                DirectCast(v.Tag, ViewInfo).AtRight = True
+                BarViews.Update(v)
             Next
             _tabs.TabPages.Clear()
             For Each tp In _pageTabs.Values
@@ -969,6 +978,7 @@ Namespace DevExpress.XtraBars.Ribbon
                 Next
                 _pageTabs(page) = tp
             Next
+            _header.Visible = _appMenu IsNot Nothing OrElse _header.Items.Count > 1
             SyncTabs()
             BarViews.Recolor(Me, _skinBack, _skinFore)
             ResumeLayout()
@@ -1116,7 +1126,7 @@ Namespace DevExpress.XtraBars.Ribbon
                     b.FlatAppearance.BorderSize = 0
                     AddHandler b.Click, Sub()
                                             HidePopup()
-                                            item.Click(l)
+                                            item.PerformClick()
                                         End Sub
                     _left.Controls.Add(b)
                     y += 38
@@ -1307,7 +1317,7 @@ Namespace DevExpress.XtraBars.Ribbon
 
     ''' <summary>The gallery of a drop-down: groups of items, laid out in columns.</summary>
     Public Class InDropDownGallery
-        Private Const ItemWidth As Integer = 176
+        Private Const ItemWidth As Integer = 186
         Private Const ItemHeight As Integer = 30
 
         Friend Sub New()

@@ -3,7 +3,7 @@
 ' Written from SoftKuB2's calls only.
 Namespace DevExpress.XtraSplashScreen
 
-    ''' <summary>The base of wait forms: small, borderless, centred and on top.</summary>
+    ''' <summary>The base of wait forms: small, borderless and centred.</summary>
     Public Class SplashScreen
         Inherits Form
 
@@ -11,7 +11,6 @@ Namespace DevExpress.XtraSplashScreen
             FormBorderStyle = FormBorderStyle.None
             StartPosition = FormStartPosition.CenterScreen
             ShowInTaskbar = False
-            TopMost = True
             BackColor = Color.White
         End Sub
 
@@ -24,37 +23,68 @@ Namespace DevExpress.XtraSplashScreen
         End Sub
     End Class
 
+    ''' <summary>
+    ''' Shows wait forms on a thread of their own, as the real manager does, so that they paint while the
+    ''' caller's thread is busy with the work they announce.
+    ''' </summary>
     Public NotInheritable Class SplashScreenManager
         Private Shared _form As Form
+        Private Shared _thread As Threading.Thread
 
         Private Sub New()
         End Sub
 
         ''' <summary>
-        ''' Shows a new instance of the form type and returns at once; the caller goes on with its work while the
-        ''' form shows. A form already shown is replaced, or, with throwExceptionIfAlreadyOpened, an error.
+        ''' Shows a new instance of the form type and returns once it is on screen. A form already shown is
+        ''' replaced, or, with throwExceptionIfAlreadyOpened, an error.
         ''' </summary>
         Public Shared Sub ShowForm(ByVal parentForm As Form, ByVal splashFormType As Type, ByVal useFadeIn As Boolean, ByVal useFadeOut As Boolean, ByVal throwExceptionIfAlreadyOpened As Boolean)
-            If _form IsNot Nothing AndAlso Not _form.IsDisposed Then
+            If _form IsNot Nothing Then
                 If throwExceptionIfAlreadyOpened Then Throw New InvalidOperationException("The splash form has already been displayed.")
                 CloseForm()
             End If
-            Dim f = DirectCast(Activator.CreateInstance(splashFormType), Form)
-            If parentForm IsNot Nothing AndAlso parentForm.Visible Then
-                f.StartPosition = FormStartPosition.Manual
-                f.Location = New Point(parentForm.Left + (parentForm.Width - f.Width) \ 2, parentForm.Top + (parentForm.Height - f.Height) \ 2)
-            End If
-            _form = f
-            f.Show()
-            f.Refresh()
+            Dim parentBounds = If(parentForm IsNot Nothing AndAlso parentForm.Visible, parentForm.Bounds, Rectangle.Empty)
+            Dim ready As New Threading.ManualResetEvent(False)
+            Dim shown As Form = Nothing
+            Dim failure As Exception = Nothing
+            Dim t As New Threading.Thread(
+                Sub()
+                    Try
+                        Dim f = DirectCast(Activator.CreateInstance(splashFormType), Form)
+                        If Not parentBounds.IsEmpty Then
+                            f.StartPosition = FormStartPosition.Manual
+                            f.Location = New Point(parentBounds.Left + (parentBounds.Width - f.Width) \ 2, parentBounds.Top + (parentBounds.Height - f.Height) \ 2)
+                        End If
+                        AddHandler f.Shown, Sub() ready.Set()
+                        shown = f
+                        Application.Run(f)
+                    Catch ex As Exception
+                        failure = ex
+                    Finally
+                        ready.Set()
+                    End Try
+                End Sub)
+            t.IsBackground = True
+            t.SetApartmentState(Threading.ApartmentState.STA)
+            t.Start()
+            ready.WaitOne(5000)
+            If failure IsNot Nothing Then Throw New InvalidOperationException("The splash form could not be shown: " & failure.Message, failure)
+            _form = shown
+            _thread = t
         End Sub
 
         Public Shared Sub CloseForm()
             Dim f = _form
+            Dim t = _thread
             _form = Nothing
-            If f Is Nothing OrElse f.IsDisposed Then Return
-            f.Close()
-            f.Dispose()
+            _thread = Nothing
+            If f Is Nothing Then Return
+            Try
+                If f.IsHandleCreated AndAlso Not f.IsDisposed Then f.Invoke(New MethodInvoker(AddressOf f.Close))
+            Catch ex As ObjectDisposedException
+            Catch ex As InvalidOperationException
+            End Try
+            If t IsNot Nothing Then t.Join(2000)
         End Sub
     End Class
 
