@@ -59,10 +59,15 @@ Public MustInherit Class ProgramTest
         Return main
     End Function
 
+    ''' <summary> A new document from the ribbon. </summary>
+    Public Shared Function NewDocument(main As SoftKuB2.MDIForm) As SoftKuB2.KuBForm
+        main.btnNew.PerformClick()
+        Return CType(main.ActiveMdiChild, SoftKuB2.KuBForm)
+    End Function
+
     ''' <summary> A new document from the ribbon, connected to the test database. </summary>
     Public Shared Function ConnectedDocument(main As SoftKuB2.MDIForm, sql As String) As SoftKuB2.KuBForm
-        main.btnNew.PerformClick()
-        Dim doc = CType(main.ActiveMdiChild, SoftKuB2.KuBForm)
+        Dim doc = NewDocument(main)
         doc.ConnectionString = TestDsn
         Assert.True(doc.ConnectionRefresh())
         doc.MySql.Text = sql

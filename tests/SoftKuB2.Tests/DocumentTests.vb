@@ -16,8 +16,7 @@ Public Class DocumentTests
     <Fact>
     Public Sub NewConnectionGoesThroughDataLinkDialogToOdbc()
         Dim main = StartMain()
-        main.btnNew.PerformClick()
-        Dim doc = CType(main.ActiveMdiChild, KuBForm)
+        Dim doc = NewDocument(main)
         Watcher.OnForm = Sub(f)
                              f.Controls("ConnectionStringBox").Text = "Provider=MSDASQL.1;Data Source=SoftKuB2Test"
                              CType(f.Controls("OKButton"), Button).PerformClick()
@@ -33,8 +32,7 @@ Public Class DocumentTests
     <Fact>
     Public Sub RefreshReopensTheStoredStringAndTheBoxHidesThePassword()
         Dim main = StartMain()
-        main.btnNew.PerformClick()
-        Dim doc = CType(main.ActiveMdiChild, KuBForm)
+        Dim doc = NewDocument(main)
         doc.ConnectionString = "Password=secret;" & TestDsn
         Assert.Equal(TestDsn, doc.MyBasePath.Text)
         doc.btnConnectionRefresh.PerformClick()
@@ -45,8 +43,7 @@ Public Class DocumentTests
     <Fact>
     Public Sub FailedRefreshSaysWhyThenOffersTheDataLinkDialog()
         Dim main = StartMain()
-        main.btnNew.PerformClick()
-        Dim doc = CType(main.ActiveMdiChild, KuBForm)
+        Dim doc = NewDocument(main)
         Dim offered As Boolean = False
         Watcher.OnForm = Sub(f)
                              offered = f.Name = "DataLinksForm"
@@ -96,8 +93,7 @@ Public Class DocumentTests
     <Fact>
     Public Sub QueryWithoutConnectionOrWithBrokenSqlKeepsTheFirstTab()
         Dim main = StartMain()
-        main.btnNew.PerformClick()
-        Dim doc = CType(main.ActiveMdiChild, KuBForm)
+        Dim doc = NewDocument(main)
         doc.MySql.Text = "Select * From Sales"
         doc.MoveNext()
         Assert.StartsWith("Connection does not exist.", Watcher.Messages.Single())

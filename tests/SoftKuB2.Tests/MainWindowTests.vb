@@ -84,16 +84,28 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub ExamplesPageShowsOneButtonPerExample()
+    Public Sub ExamplesPageShowsOneButtonPerExampleAndRunsIt()
         Dim folder = Path.Combine(Application.StartupPath, "Examples")
         Directory.CreateDirectory(folder)
-        File.WriteAllText(Path.Combine(folder, "Sales.sfcb"), "")
         Try
             Dim main = StartMain()
+            Assert.False(main.FavTab.Visible)
+            Dim doc = ConnectedDocument(main, "Select Region, Amount From Sales")
+            doc.MoveNext()
+            doc.Save(Path.Combine(folder, "Sales.sfcb"))
+            main.Close()
+            SoftKuB2.My.MyProject.Forms.MDIForm = Nothing
+
+            main = StartMain()
             Assert.True(main.FavTab.Visible)
             Assert.Equal("Sales", main.btnSample1.Caption)
             Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Always, main.btnSample1.Visibility)
             Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Never, main.btnSample2.Visibility)
+            main.btnSample1.PerformClick()
+            Dim example = CType(main.ActiveMdiChild, KuBForm)
+            Assert.Equal("Sales", example.Text)
+            Assert.Empty(Watcher.Errors)
+            Assert.Equal(3, example.ActiveTab)
         Finally
             Directory.Delete(folder, True)
         End Try
@@ -104,11 +116,13 @@ Public Class MainWindowTests
         Dim main = StartMain()
         Dim other = Enumerable.Range(0, main.SubTheme.ItemLinks.Count).Select(Function(i) main.SubTheme.ItemLinks(i).Item).First(Function(t) t.Caption <> "Office 2013")
         other.PerformClick()
+        main.Width = 900
         Assert.Equal(other.Caption, main.defaultLookAndFeel1.LookAndFeel.SkinName)
         Assert.Equal(other.Caption, SoftKuB2.My.Settings.Theme)
         Assert.True(CType(other, DevExpress.XtraBars.BarCheckItem).Checked)
         main.Close()
         Assert.Equal(other.Caption, SoftKuB2.My.Settings.SkinName)
+        Assert.Equal(900, SoftKuB2.My.Settings.MDIWidth)
         SoftKuB2.My.Settings.Theme = "Office 2013"
     End Sub
 
