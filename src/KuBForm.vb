@@ -1208,6 +1208,8 @@ OutSub:
             Me.KuB.BeginUpdate()
             Me.KuB.Fields.Clear()
             Me.KuB.DataSource = KuBData
+            ' Saved filters are keyed by caption and hold the included values.
+            Dim Filters As New DataView(FilterSettings)
             For Each Dr As DataRow In ColumnsSettings.Rows
                 Dim Fld As New PivotGridField(CStr(Dr.Item(0)), CType(Dr.Item(2), PivotArea))
                 Fld.AreaIndex = CInt(Dr.Item(3))
@@ -1221,8 +1223,6 @@ OutSub:
                 Fld.ValueFormat.FormatString = Fld.CellFormat.FormatString
                 Me.KuB.Fields.Add(Fld)
 
-                ' Saved filters are keyed by caption and hold the included values.
-                Dim Filters As New DataView(FilterSettings)
                 Filters.RowFilter = "field_name='" & Fld.Caption.Replace("'", "''") & "'"
                 If Filters.Count > 0 Then
                     Dim Values(Filters.Count - 1) As Object
@@ -1231,8 +1231,8 @@ OutSub:
                     Next
                     Fld.FilterValues.SetValues(Values, PivotFilterType.Included, False)
                 End If
-                Filters.Dispose()
             Next
+            Filters.Dispose()
             Me.KuB.EndUpdate()
             ChangeChartType()
             FlagBuild = True

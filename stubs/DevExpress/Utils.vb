@@ -148,11 +148,9 @@ Namespace DevExpress.Utils
     Public Class Images
         Inherits List(Of Image)
 
-        Private ReadOnly _keys As New Dictionary(Of Integer, String)
-
+        ''' <summary>Names are not looked up here; the index must hold an image.</summary>
         Public Sub SetKeyName(ByVal index As Integer, ByVal name As String)
             If index < 0 OrElse index >= Count Then Throw New ArgumentOutOfRangeException(NameOf(index))
-            _keys(index) = name
         End Sub
     End Class
 
