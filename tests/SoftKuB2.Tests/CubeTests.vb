@@ -42,10 +42,6 @@ Public Class CubeTests
         Return doc.KuB.Fields.Cast(Of PivotGridField).Single(Function(f) f.Caption = caption)
     End Function
 
-    Private Shared Function Call_(target As Object, method As String, ParamArray args As Object()) As Object
-        Return target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
-    End Function
-
     Private Shared Function Private_(target As Object, name As String) As Object
         Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(target)
     End Function
@@ -79,7 +75,7 @@ Public Class CubeTests
     Public Sub MovingAFieldRewritesTheColumnSettings()
         Dim main = StartMain()
         Dim doc = BuiltCube(main, PivotSummaryType.Sum)
-        Call_(doc.KuB, "MoveField", Field(doc, "Product"), PivotArea.RowArea)
+        CallHidden(doc.KuB, "MoveField", Field(doc, "Product"), PivotArea.RowArea)
         Dim product = doc.ColumnsSettings.Rows.Cast(Of DataRow).Single(Function(r) CStr(r(4)) = "Product")
         Assert.Equal(CInt(PivotArea.RowArea), CInt(product(2)))
         Assert.Equal(1, CInt(product(3)))
@@ -95,7 +91,7 @@ Public Class CubeTests
                              list.SetItemChecked(list.Items.IndexOf("South"), False)
                              f.Controls.OfType(Of Panel)().Single().Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
                          End Sub
-        Call_(doc.KuB, "ShowFilterDialog", Field(doc, "Region"))
+        CallHidden(doc.KuB, "ShowFilterDialog", Field(doc, "Region"))
         Assert.Equal({"Region|North"}, doc.FilterSettings.Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & r(1)).ToArray())
         Assert.DoesNotContain("South/2023", Cells(doc).Keys)
     End Sub
@@ -107,7 +103,7 @@ Public Class CubeTests
         Dim pivot = doc.KuB
         Dim colX = CType(Private_(pivot, "_colX"), Integer()), firstData = CInt(Private_(pivot, "_nRowHdr"))
         Dim y = CInt(Private_(pivot, "_tableTop")) + CInt(Private_(pivot, "_nColHdr")) * CInt(Private_(pivot, "_rowH")) + 3
-        Call_(pivot, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, colX(firstData) + 3 + pivot.AutoScrollPosition.X, y + pivot.AutoScrollPosition.Y, 0))
+        CallHidden(pivot, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, colX(firstData) + 3 + pivot.AutoScrollPosition.X, y + pivot.AutoScrollPosition.Y, 0))
         Dim drill = Application.OpenForms.Cast(Of Form).Single(Function(f) f.Text = "Drill Down Form")
         Dim rows = CType(drill.Controls.OfType(Of DevExpress.XtraGrid.GridControl)().Single().DataSource, PivotDrillDownDataSource)
         ' North in 2023: three sales.

@@ -59,6 +59,14 @@ Public MustInherit Class ProgramTest
         Return main
     End Function
 
+    ''' <summary>
+    ''' Calls a method that the control keeps to itself, as the user's mouse or keyboard does
+    ''' (OnMouseClick, OnLeave...), or the stand-in's own menu action.
+    ''' </summary>
+    Public Shared Function CallHidden(target As Object, method As String, ParamArray args As Object()) As Object
+        Return target.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, args)
+    End Function
+
     ''' <summary> A new document from the ribbon. </summary>
     Public Shared Function NewDocument(main As SoftKuB2.MDIForm) As SoftKuB2.KuBForm
         main.btnNew.PerformClick()

@@ -1,13 +1,8 @@
-Imports System.Reflection
 Imports SoftKuB2
 
 ''' <summary> The document wizard against the test database: connection, SQL, query, column settings. </summary>
 Public Class DocumentTests
     Inherits ProgramTest
-
-    Private Shared Sub Raise(c As Control, eventMethod As String)
-        GetType(Control).GetMethod(eventMethod, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
-    End Sub
 
     Private Shared Function SettingsRow(doc As KuBForm, caption As String) As DataRow
         Return doc.ColumnsSettings.Rows.Cast(Of DataRow).Single(Function(r) CStr(r(4)) = caption)
@@ -62,7 +57,7 @@ Public Class DocumentTests
         doc.QB.SQL = "Select Region From Sales"
         Assert.Equal("Select Region From Sales", doc.MySql.Text)
         doc.MySql.Text = "Select Product From Sales"
-        Raise(doc.MySql, "OnLeave")
+        CallHidden(doc.MySql, "OnLeave", EventArgs.Empty)
         Assert.Equal("Select Product From Sales", doc.QB.SQL)
     End Sub
 

@@ -1,4 +1,3 @@
-Imports System.Drawing
 Imports SoftKuB2
 
 ''' <summary> The main window as the program starts it: ribbon, themes, recent files (J1). </summary>
@@ -14,11 +13,6 @@ Public Class MainWindowTests
         walk(main)
         Return all
     End Function
-
-    ''' <summary> A left click at a point of a control, as the mouse gives it. </summary>
-    Public Shared Sub UserClick(c As Control, at As Point)
-        GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {New MouseEventArgs(MouseButtons.Left, 1, at.X, at.Y, 0)})
-    End Sub
 
     <Fact>
     Public Sub StartShowsRibbonThemeMenuAndRecentFiles()
@@ -67,7 +61,7 @@ Public Class MainWindowTests
         Assert.Equal(9, labels.Count)
         ' A click opens the file (here a missing one, which says so) and moves it to the top.
         Watcher.Answer = "OK"
-        UserClick(labels.Single(Function(l) l.Text = "f5.sfcb"), New Point(10, 5))
+        CallHidden(labels.Single(Function(l) l.Text = "f5.sfcb"), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 10, 5, 0))
         Application.DoEvents()
         Assert.NotEmpty(Watcher.Messages)
         main.Close()
