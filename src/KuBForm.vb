@@ -1,4 +1,4 @@
-Imports System.IO
+﻿Imports System.IO
 Imports ActiveDatabaseSoftware.ActiveQueryBuilder
 
 Imports DevExpress.Data.PivotGrid
@@ -136,11 +136,10 @@ Partial Public Class KuBForm
             Return connString
         End If
 
-        ' A Password entry is only stripped when a ";" follows it; otherwise the string is
-        ' returned as it is.
+        ' A Password entry is stripped through the ";" that follows it, or to the end of the string.
         Dim pwdEnd As Integer = InStr(pwdPos, connString, ";", CompareMethod.Text)
         If pwdEnd <= 0 Then
-            Return connString
+            pwdEnd = connString.Length
         End If
 
         ' Cuts from the "P" of "Password" through the following ";". InStr is 1-based and
@@ -253,6 +252,8 @@ Partial Public Class KuBForm
             Me.KuB.OptionsView.ShowGrandTotalsForSingleValues = value
             Me.KuB.OptionsView.ShowColumnGrandTotals = value
             Me.KuB.OptionsView.EndUpdate()
+            ' Written to the document only when it differs, so an unchanged value leaves it clean.
+            If ReadParameter("ShowColumnGrandTotals", "") <> value.ToString() Then WriteParameter("ShowColumnGrandTotals", value.ToString())
         End Set
     End Property
 
@@ -265,6 +266,7 @@ Partial Public Class KuBForm
             Me.KuB.OptionsView.BeginUpdate()
             Me.KuB.OptionsView.ShowColumnTotals = value
             Me.KuB.OptionsView.EndUpdate()
+            If ReadParameter("ShowColumnTotals", "") <> value.ToString() Then WriteParameter("ShowColumnTotals", value.ToString())
         End Set
     End Property
 
@@ -289,6 +291,7 @@ Partial Public Class KuBForm
                 Else
                     Me.DE_Chart.SeriesTemplate.LegendPointOptions.Pattern = "{V}"
                     Me.DE_Chart.SeriesTemplate.PointOptions.Pattern = "{V}"
+                    Me.ChartFormat = NumericFormat.General
                     ' Each data-area field resets precision to 8, and the formats "0.00" and "0"
                     ' map to Number/2 and FixedPoint/0. With several data fields, the last one
                     ' wins.
@@ -896,18 +899,17 @@ Partial Public Class KuBForm
                 If MyConn.State = ConnectionState.Open Then
 
                     Application.DoEvents()
+                    ' "Select *" on its own is treated as an empty query from the designer.
+                    If Trim(MySql.Text) = "Select *" Then
+                        MsgBox("Your SQL Query is empty. Please, create SQL Query by SQL designer")
+                        GoTo OutSub
+                    End If
                     Dim MyCommand As New OleDb.OleDbCommand(MySql.Text, MyConn)
                     MyCommand.CommandTimeout = 300
                     ' The first, schema-only read builds typed columns from the reader's schema.
                     ' Rows are read with a second reader after DR.Close.
                     DR = MyCommand.ExecuteReader(CommandBehavior.SchemaOnly)
 
-
-                    ' "Select *" on its own is treated as an empty query from the designer.
-                    If Trim(MySql.Text) = "Select *" Then
-                        MsgBox("Your SQL Query is empty. Please, create SQL Query by SQL designer")
-                        GoTo OutSub
-                    End If
                     If DR.GetSchemaTable Is Nothing Then
                         MsgBox("Can't execute this query. Please, check your SQL Query.")
                         GoTo OutSub
@@ -1176,13 +1178,13 @@ OutFromExecuteFunct:
             ' Only reached on full success. Every GoTo OutSub path returns False.
             MessageReturn = True
 
-' The Finally block below closes the wait dialog and restores the cursor on every path, including
-' exceptions.
+' The Finally block below hides the progress item, closes the wait dialog and restores the cursor
+' on every path, including exceptions.
 OutSub:
-            MDIForm.ProgressBar.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
         Catch ex As Exception
             ExceptionMessageBox.Show(ex)
         Finally
+            MDIForm.ProgressBar.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
             CloseWaitDialog()
             Me.Cursor = Cursors.Arrow
         End Try
@@ -1196,8 +1198,9 @@ OutSub:
 
     Public Function BuildKuB() As Boolean
         Dim FlagBuild As Boolean = False
-        ' Without a query result the query runs first; its failure stops the build.
-        If KuBData.Columns.Count = 0 Then
+        ' Without a query result, or when the SQL differs from the one the result came from, the
+        ' query runs first; its failure stops the build.
+        If KuBData.Columns.Count = 0 OrElse MySql.Text <> ReadParameter("SQL String", "") Then
             If Not ExecuteQuery() Then Return False
         End If
         Try
@@ -1421,8 +1424,8 @@ OutSub:
     Private Sub DrillForm_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles _FrmDrillDown.KeyUp
         Try
             If e.KeyCode = Keys.Escape Then
-                ' Escape closes the drill form by disposing it; losing focus does the same.
-                CType(sender, XtraForm).Dispose()
+                ' Escape closes the drill form, so that FormClosing saves its size; losing focus disposes it.
+                CType(sender, XtraForm).Close()
             End If
         Catch ex As Exception
             ExceptionMessageBox.Show(ex)
@@ -1518,11 +1521,14 @@ OutSub:
                 DV_.Item(4) = Me.KuB.Fields(ind).Caption
                 DV_.Item(5) = Me.KuB.Fields(ind).GroupInterval
                 ' Column-area fields take their format from ValueFormat; all others take it from
-                ' CellFormat.
+                ' CellFormat. The column holds FormatTypeEnum ids: Custom is "0" (IntegerOnly) or "0.00" (Standard).
+                Dim Fmt As DevExpress.Utils.FormatInfo = Me.KuB.Fields(ind).CellFormat
                 If Me.KuB.Fields(ind).Area = PivotArea.ColumnArea Then
-                    DV_.Item("CellFormatType") = Me.KuB.Fields(ind).ValueFormat.FormatType
-                Else
-                    DV_.Item("CellFormatType") = Me.KuB.Fields(ind).CellFormat.FormatType
+                    Fmt = Me.KuB.Fields(ind).ValueFormat
+                End If
+                DV_.Item("CellFormatType") = Fmt.FormatType
+                If Fmt.FormatType = DevExpress.Utils.FormatType.Custom Then
+                    DV_.Item("CellFormatType") = If(Fmt.FormatString = "0", FormatTypeEnum.IntegerOnly, FormatTypeEnum.Standard)
                 End If
 
                 DV_.Item(7) = Me.KuB.Fields(ind).SummaryType

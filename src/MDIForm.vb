@@ -1,4 +1,4 @@
-Imports System.IO
+﻿Imports System.IO
 Imports DevExpress.XtraPrinting
 Imports DevExpress.XtraCharts
 Imports DevExpress.Skins
@@ -593,14 +593,15 @@ Public Class MDIForm
         ' Inserts the element at the start (bottom) of the list 
         Public Sub InsertElement(ByVal value As Object)
             Dim currentName As String = value.ToString()
-            Dim parts() As String = currentName.Split(","c)
-            Dim name As String = parts(0)
+            ' A line of the MRU file is "path,checked"; the path itself may hold commas.
+            Dim cut As Integer = currentName.LastIndexOf(","c)
+            Dim name As String = currentName
 
             Dim found As Boolean = False
 
             Dim checked As Boolean = False
-            If parts.Length > 1 Then
-                checked = parts(1).ToLower().Equals("true")
+            If cut >= 0 AndAlso Boolean.TryParse(currentName.Substring(cut + 1), checked) Then
+                name = currentName.Substring(0, cut)
             End If
 
             For Each currentLabel As DevExpress.XtraBars.Ribbon.AppMenuFileLabel In container.Controls
@@ -738,7 +739,7 @@ Public Class MDIForm
             For i As Integer = arList.Count - 1 To 0 Step -1
 
                 ' Each line is "path,checked", for example "C:\Data\Sales.sfcb,True".
-                ' InsertElement splits on the first comma to read it back.
+                ' InsertElement splits on the last comma to read it back.
                 oStream.WriteLine(String.Format("{0},{1}", arList(i).ToString(), arList.GetLabelChecked(arList(i).ToString())))
 
             Next
@@ -1051,11 +1052,10 @@ Public Class MDIForm
         Dim i As Integer
         Timer1.Enabled = False
         ' Command-line arguments are opened one second after Load, on the first tick, with autoRun
-        ' True. The timer is disabled first so this runs only once. An argument qualifies only if
-        ' it is longer than 7 characters and ends in lower-case ".sfcb". "ab.sfcb" (7 characters)
-        ' is skipped, and ".SFCB" never matches.
+        ' True. The timer is disabled first so this runs only once. Any argument ending in ".sfcb",
+        ' in any case, is a document.
         For i = 0 To startParam.Count - 1
-            If Len(startParam.Item(i)) > 7 AndAlso Microsoft.VisualBasic.Right(startParam.Item(i).ToString, 5) = ".sfcb" Then
+            If startParam.Item(i).ToString.EndsWith(".sfcb", StringComparison.OrdinalIgnoreCase) Then
                 CreateNewDocument(startParam.Item(i).ToString, True)
             End If
         Next

@@ -1,4 +1,4 @@
-Imports System.Reflection
+﻿Imports System.Reflection
 Imports DevExpress.XtraCharts
 Imports SoftKuB2
 
@@ -32,6 +32,10 @@ Public Class ChartAndPrintTests
         ' A caption that is no chart type changes nothing.
         main.ChartGalleryCheckItem("NoSuchChart", True)
         Assert.Equal(ViewType.Pie, doc.ChartType)
+        ' Other types go back to plain values.
+        main.ChartGalleryCheckItem("Line", True)
+        Assert.Equal(NumericFormat.General, doc.ChartFormat)
+        Assert.Equal(CInt(NumericFormat.General).ToString(), doc.ReadParameter("ChartFormat", ""))
     End Sub
 
     <Fact>

@@ -75,11 +75,15 @@ Public Class CubeTests
     Public Sub MovingAFieldRewritesTheColumnSettings()
         Dim main = StartMain()
         Dim doc = BuiltCube(main, PivotSummaryType.Sum)
+        ' Amount as Integer (FormatTypeEnum 4) keeps that format through the rewrite.
+        doc.ColumnsSettings.Rows.Cast(Of DataRow).Single(Function(r) CStr(r(4)) = "Amount")("CellFormatType") = 4
+        doc.BuildKuB()
         CallHidden(doc.KuB, "MoveField", Field(doc, "Product"), PivotArea.RowArea)
         Dim product = doc.ColumnsSettings.Rows.Cast(Of DataRow).Single(Function(r) CStr(r(4)) = "Product")
         Assert.Equal(CInt(PivotArea.RowArea), CInt(product(2)))
         Assert.Equal(1, CInt(product(3)))
         Assert.Equal(doc.KuB.Fields.Count, doc.ColumnsSettings.Rows.Count)
+        Assert.Equal(4, CInt(doc.ColumnsSettings.Rows.Cast(Of DataRow).Single(Function(r) CStr(r(4)) = "Amount")("CellFormatType")))
     End Sub
 
     <Fact>
@@ -109,7 +113,11 @@ Public Class CubeTests
         ' North in 2023: three sales.
         Assert.Equal(3, rows.RowCount)
         Assert.Equal(420, rows.Cast(Of DataRowView).Sum(Function(r) CDbl(r("Amount"))))
-        drill.Close()
+        ' Esc closes it and its size is remembered.
+        drill.Size = New Size(510, 310)
+        CallHidden(drill, "OnKeyUp", New KeyEventArgs(Keys.Escape))
+        Assert.True(drill.IsDisposed)
+        Assert.Equal(New Size(510, 310), SoftKuB2.My.Settings.frmDrillDownSize)
     End Sub
 
     <Fact>
@@ -120,8 +128,13 @@ Public Class CubeTests
         main.btnShowTotals.PerformClick()
         Assert.True(doc.ChartShowTotals)
         Assert.Equal(700, Cells(doc)("North/Grand Total"))
+        ' The same value leaves the document clean; a new one is written to it.
+        doc.KuBSet.AcceptChanges()
+        doc.ShowColumnTotals = doc.ShowColumnTotals
+        Assert.False(doc.IsDirty)
         main.chkShowGrandTotals.Checked = False
         Assert.False(doc.ShowColumnGrandTotals)
+        Assert.Equal("False", doc.ReadParameter("ShowColumnGrandTotals", ""))
         Assert.DoesNotContain("North/Grand Total", Cells(doc).Keys)
         main.chkShowGrandTotals.Checked = True
         Assert.Contains("North/Grand Total", Cells(doc).Keys)

@@ -33,6 +33,9 @@ Public Class DocumentTests
         doc.btnConnectionRefresh.PerformClick()
         Assert.Equal(ConnectionState.Open, doc.ODBCConn.State)
         Assert.Equal("Password=secret;" & TestDsn, doc.ReadParameter("Connection String", ""))
+        ' A trailing Password entry is hidden too.
+        doc.ConnectionString = TestDsn & ";Password=secret"
+        Assert.Equal(TestDsn & ";", doc.MyBasePath.Text)
     End Sub
 
     <Fact>
@@ -98,6 +101,7 @@ Public Class DocumentTests
         doc.MoveNext()
         Assert.Single(Watcher.Errors)
         Assert.Equal(0, doc.ActiveTab)
+        Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Never, main.ProgressBar.Visibility)
     End Sub
 
     <Fact>
@@ -136,6 +140,13 @@ Public Class DocumentTests
         doc.ActiveTab = 0
         doc.ActiveTab = 1
         Assert.NotSame(firstRun, doc.KuBData)
+        ' Build after the SQL was changed runs the new query first.
+        doc.ActiveTab = 0
+        doc.MySql.Text = "Select * From Sales Where Region = 'North'"
+        main.btnBuild.PerformClick()
+        Assert.Equal(3, doc.ActiveTab)
+        Assert.Equal(doc.MySql.Text, doc.ReadParameter("SQL String", ""))
+        Assert.True(doc.KuBData.Rows.Cast(Of DataRow).All(Function(r) CStr(r("Region")) = "North"))
     End Sub
 
     <Fact>

@@ -17,7 +17,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub StartShowsRibbonThemeMenuAndRecentFiles()
         Dim mru = Path.Combine(WorkFunctions.getPathToAppData().Replace("\", "/"), "RibbonMRUFiles.ini")
-        File.WriteAllLines(mru, {"/data/a.sfcb,False", "/data/b.sfcb,True"})
+        File.WriteAllLines(mru, {"/data/a,1.sfcb,False", "/data/b.sfcb,True"})
         Dim main = StartMain()
 
         Assert.True(main.Visible)
@@ -30,6 +30,7 @@ Public Class MainWindowTests
         Dim labels = RecentLabels(main)
         Assert.Equal(2, labels.Count)
         Assert.True(labels.Single(Function(l) l.Text = "b.sfcb").Checked)
+        Assert.Equal("/data/a,1.sfcb", labels.Single(Function(l) l.Text = "a,1.sfcb").Tag)
         Assert.False(main.btnSave.Enabled)
         Assert.Empty(Watcher.Errors)
     End Sub
