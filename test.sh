@@ -9,7 +9,7 @@ dotnet build tests/SoftKuB2.Tests/SoftKuB2.Tests.vbproj -c Release -o out/tests 
 runner="$(ls "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)"
 work="$(mktemp -d)"
 sqlite3 "$work/sales.db" < tests/SoftKuB2.Tests/testdata.sql
-printf '[SoftKuB2Test]\nDriver=/usr/lib/x86_64-linux-gnu/odbc/libsqlite3odbc.so\nDatabase=%s\n' "$work/sales.db" > "$work/odbc.ini"
+printf '[SoftKuB2Test]\nDriver=SQLite3\nDatabase=%s\n' "$work/sales.db" > "$work/odbc.ini"
 export ODBCINI="$work/odbc.ini" HOME="$work/home" MONO_IOMAP=all
 mkdir -p "$HOME"
 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" out/tests/SoftKuB2.Tests.dll -parallel none -noshadow -xml "$work/results.xml" "$@" || true

@@ -1,4 +1,4 @@
-Public Class Registration
+﻿Public Class Registration
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
@@ -35,7 +35,11 @@ Public Class Registration
     End Sub
 
     Private Sub btnShop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShop.Click
-        Process.Start("http://caltarix.co/shop/")
+        Try
+            Process.Start("http://caltarix.co/shop/")
+        Catch ex As Exception
+            ExceptionMessageBox.Show(ex)
+        End Try
     End Sub
 
     Private Sub btnRegister_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRegister.Click
@@ -62,7 +66,11 @@ Public Class Registration
     End Sub
 
     Private Sub btnSite_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSite.Click
-        Process.Start("http://caltarix.co")
+        Try
+            Process.Start("http://caltarix.co")
+        Catch ex As Exception
+            ExceptionMessageBox.Show(ex)
+        End Try
     End Sub
 
 End Class
