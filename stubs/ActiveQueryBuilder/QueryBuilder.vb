@@ -60,7 +60,13 @@ Namespace ActiveDatabaseSoftware.ActiveQueryBuilder
                 Return
             End If
             Try
-                Dim t As DataTable = conn.GetSchema("Tables")
+                Dim t As DataTable
+                Try
+                    t = conn.GetSchema("Tables")
+                Catch ex As Exception When TypeOf conn Is Odbc.OdbcConnection
+                    ' Mono's OdbcConnection.GetSchema lacks its metadata resource; ask the driver manager instead.
+                    t = OdbcTables(conn.ConnectionString)
+                End Try
                 For Each r As DataRow In t.Rows
                     If Not t.Columns.Contains("TABLE_TYPE") OrElse Not r("TABLE_TYPE").ToString().StartsWith("SYSTEM", StringComparison.OrdinalIgnoreCase) Then
                         _tables.Items.Add(CStr(r("TABLE_NAME")))
@@ -70,6 +76,41 @@ Namespace ActiveDatabaseSoftware.ActiveQueryBuilder
                 _status.Text = "Tables could not be read: " & ex.Message
             End Try
         End Sub
+
+        ' ODBC's driver manager (odbc32.dll, which Mono maps to unixODBC's libodbc.so.2). Handle types 1 environment,
+        ' 2 connection, 3 statement; 200 is SQL_ATTR_ODBC_VERSION, -3 SQL_NTS, 1 SQL_C_CHAR.
+        Private Declare Function SQLAllocHandle Lib "odbc32.dll" (type As Short, input As IntPtr, ByRef output As IntPtr) As Short
+        Private Declare Function SQLSetEnvAttr Lib "odbc32.dll" (env As IntPtr, attribute As Integer, value As IntPtr, length As Integer) As Short
+        Private Declare Function SQLDriverConnect Lib "odbc32.dll" (dbc As IntPtr, window As IntPtr, inString As String, inLength As Short, outString As IntPtr, outSize As Short, outLength As IntPtr, completion As UShort) As Short
+        Private Declare Function SQLTables Lib "odbc32.dll" (stmt As IntPtr, catalog As IntPtr, catalogLength As Short, schema As IntPtr, schemaLength As Short, table As IntPtr, tableLength As Short, type As String, typeLength As Short) As Short
+        Private Declare Function SQLFetch Lib "odbc32.dll" (stmt As IntPtr) As Short
+        Private Declare Function SQLGetData Lib "odbc32.dll" (stmt As IntPtr, column As UShort, targetType As Short, buffer As Text.StringBuilder, size As IntPtr, ByRef length As IntPtr) As Short
+        Private Declare Function SQLDisconnect Lib "odbc32.dll" (dbc As IntPtr) As Short
+        Private Declare Function SQLFreeHandle Lib "odbc32.dll" (type As Short, handle As IntPtr) As Short
+
+        ' The names of the tables (TABLE_NAME, column 3 of SQLTables) on a second connection with the same string.
+        Private Shared Function OdbcTables(connectionString As String) As DataTable
+            Dim t As New DataTable, env, dbc, stmt, length As IntPtr, name As New Text.StringBuilder(256)
+            t.Columns.Add("TABLE_NAME")
+            Try
+                SQLAllocHandle(1, IntPtr.Zero, env)
+                SQLSetEnvAttr(env, 200, New IntPtr(3), 0)
+                SQLAllocHandle(2, env, dbc)
+                If SQLDriverConnect(dbc, IntPtr.Zero, connectionString, -3, IntPtr.Zero, 0, IntPtr.Zero, 0) < 0 Then Throw New Exception("ODBC could not connect with " & connectionString)
+                SQLAllocHandle(3, dbc, stmt)
+                If SQLTables(stmt, IntPtr.Zero, 0, IntPtr.Zero, 0, IntPtr.Zero, 0, "TABLE", -3) < 0 Then Throw New Exception("ODBC could not list the tables")
+                Do While SQLFetch(stmt) = 0
+                    SQLGetData(stmt, 3, 1, name, New IntPtr(name.Capacity), length)
+                    t.Rows.Add(name.ToString())
+                Loop
+            Finally
+                SQLFreeHandle(3, stmt)
+                SQLDisconnect(dbc)
+                SQLFreeHandle(2, dbc)
+                SQLFreeHandle(1, env)
+            End Try
+            Return t
+        End Function
     End Class
 
     Public Class AddObjectFormOptions

@@ -13,7 +13,9 @@ Namespace MSDASC
     Public Class DataLinks
 
         ' Shows a modal dialog (Name "DataLinksForm", its text box "ConnectionStringBox", buttons "OKButton" and
-        ' "CancelButton") that edits the connection's ConnectionString. OK writes the text back and returns True.
+        ' "CancelButton") that edits the connection's ConnectionString. OK writes the text back and returns True; like
+        ' the real dialog it hands back an OLE DB string, so text without a Provider entry goes to ADO's default
+        ' provider as ODBC's extended properties (DSN=Shop becomes Provider=MSDASQL.1;Extended Properties="DSN=Shop").
         Public Function PromptEdit(ByRef connection As Object) As Boolean
             Using f As New Form, box As New TextBox, hint As New Label, ok As New Button, cancel As New Button
                 f.Name = "DataLinksForm"
@@ -38,7 +40,9 @@ Namespace MSDASC
                 f.CancelButton = cancel
 
                 If f.ShowDialog() <> DialogResult.OK Then Return False
-                connection.ConnectionString = box.Text.Trim()
+                Dim s As String = box.Text.Trim()
+                If s.IndexOf("Provider=", StringComparison.OrdinalIgnoreCase) < 0 Then s = "Provider=MSDASQL.1;Extended Properties=""" & s & """"
+                connection.ConnectionString = s
                 Return True
             End Using
         End Function

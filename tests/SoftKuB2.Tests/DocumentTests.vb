@@ -54,8 +54,11 @@ Public Class DocumentTests
     Public Sub QueryBuilderAndSqlPaneStayInStep()
         Dim main = StartMain()
         Dim doc = ConnectedDocument(main, "")
-        doc.QB.SQL = "Select Region From Sales"
-        Assert.Equal("Select Region From Sales", doc.MySql.Text)
+        ' A double-click on a table the builder lists (read through ODBC's SQLTables) writes its query.
+        Dim tables = CType(doc.QB.Controls("Tables"), ListBox)
+        tables.SelectedItem = "Sales"
+        CallHidden(tables, "OnDoubleClick", EventArgs.Empty)
+        Assert.Equal("Select * From Sales", doc.MySql.Text)
         doc.MySql.Text = "Select Product From Sales"
         CallHidden(doc.MySql, "OnLeave", EventArgs.Empty)
         Assert.Equal("Select Product From Sales", doc.QB.SQL)
