@@ -115,8 +115,12 @@ Namespace DevExpress.XtraGrid
             End Get
         End Property
 
-        ''' <summary>Builds the grid's columns from the view's columns and binds the data.</summary>
-        Friend Sub RefreshGrid()
+        ''' <summary>
+        ''' Builds the grid's columns from the view's columns and binds the data. A view left without
+        ''' columns gets the data's fields unless its columns were just changed (cleared): then they
+        ''' come from the next data source.
+        ''' </summary>
+        Friend Sub RefreshGrid(Optional ByVal populate As Boolean = True)
             If _initializing Then Return
             If Grid.IsCurrentCellInEditMode Then Grid.CancelEdit()
             If Grid.CurrentCell IsNot Nothing Then Grid.CurrentCell = Nothing
@@ -126,7 +130,7 @@ Namespace DevExpress.XtraGrid
             If v Is Nothing Then Return
             Dim props As PropertyDescriptorCollection = Nothing
             If _list IsNot Nothing Then props = ListBindingHelper.GetListItemProperties(_list)
-            If props IsNot Nothing AndAlso v.Columns.Count = 0 Then v.Columns.Populate(props)
+            If populate AndAlso props IsNot Nothing AndAlso v.Columns.Count = 0 Then v.Columns.Populate(props)
             For Each c As GridColumn In v.Columns
                 Grid.Columns.Add(MakeColumn(c, props))
             Next
@@ -596,7 +600,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
         End Sub
 
         Private Sub Changed()
-            If Not _populating AndAlso _view.ShownBy IsNot Nothing Then _view.ShownBy.RefreshGrid()
+            If Not _populating AndAlso _view.ShownBy IsNot Nothing Then _view.ShownBy.RefreshGrid(False)
         End Sub
     End Class
 

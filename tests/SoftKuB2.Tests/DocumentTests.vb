@@ -134,8 +134,11 @@ Public Class DocumentTests
         Assert.Equal(3, doc.ActiveTab)
         Assert.False(main.btnMoveNext.Enabled)
         doc.ActiveTab = 0
+        doc.MySql.Text = "Select Region, Amount From Sales"
         doc.ActiveTab = 1
         Assert.NotSame(firstRun, doc.KuBData)
+        ' The result grid shows the new query's columns.
+        Assert.Equal({"Region", "Amount"}, doc.GridView1.Columns.Select(Function(c) c.FieldName))
     End Sub
 
     <Fact>
