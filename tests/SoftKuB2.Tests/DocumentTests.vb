@@ -1,4 +1,4 @@
-Imports SoftKuB2
+﻿Imports SoftKuB2
 
 ''' <summary> The document wizard against the test database: connection, SQL, query, column settings. </summary>
 Public Class DocumentTests
@@ -141,8 +141,11 @@ Public Class DocumentTests
         Assert.Equal(3, doc.ActiveTab)
         Assert.False(main.btnMoveNext.Enabled)
         doc.ActiveTab = 0
+        doc.MySql.Text = "Select Region, Amount From Sales"
         doc.ActiveTab = 1
         Assert.NotSame(firstRun, doc.KuBData)
+        ' The result grid shows the new query's columns.
+        Assert.Equal({"Region", "Amount"}, doc.GridView1.Columns.Select(Function(c) c.FieldName))
         ' Build after the SQL was changed runs the new query first.
         doc.ActiveTab = 0
         doc.MySql.Text = "Select * From Sales Where Region = 'North'"
