@@ -1,4 +1,4 @@
-﻿Imports System.IO
+Imports System.IO
 Imports DevExpress.XtraPrinting
 Imports DevExpress.XtraCharts
 Imports DevExpress.Skins

@@ -1,4 +1,4 @@
-﻿Public Class Registration
+Public Class Registration
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()

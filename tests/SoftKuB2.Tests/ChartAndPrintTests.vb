@@ -1,4 +1,4 @@
-﻿Imports System.Reflection
+Imports System.Reflection
 Imports DevExpress.XtraCharts
 Imports SoftKuB2
 

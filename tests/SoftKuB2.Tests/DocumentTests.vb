@@ -1,4 +1,4 @@
-﻿Imports SoftKuB2
+Imports SoftKuB2
 
 ''' <summary> The document wizard against the test database: connection, SQL, query, column settings. </summary>
 Public Class DocumentTests
