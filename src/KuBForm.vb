@@ -292,11 +292,12 @@ Partial Public Class KuBForm
                     Me.DE_Chart.SeriesTemplate.LegendPointOptions.Pattern = "{V}"
                     Me.DE_Chart.SeriesTemplate.PointOptions.Pattern = "{V}"
                     Me.ChartFormat = NumericFormat.General
-                    ' Each data-area field resets precision to 8, and the formats "0.00" and "0"
-                    ' map to Number/2 and FixedPoint/0. With several data fields, the last one
-                    ' wins.
+                    ' Each data-area field resets format to General and precision to 8, and the
+                    ' formats "0.00" and "0" map to Number/2 and FixedPoint/0. With several data
+                    ' fields, the last one sets both.
                     For Each ff As PivotGridField In Me.KuB.Fields
                         If ff.Area = PivotArea.DataArea Then
+                            Me.ChartFormat = NumericFormat.General
                             Me.ChartPrecision = 8
                             Select Case ff.ValueFormat.FormatType
                                 Case DevExpress.Utils.FormatType.Custom
@@ -607,6 +608,7 @@ Partial Public Class KuBForm
         Catch ex As Exception
             ExceptionMessageBox.Show(ex)
         End Try
+        MDIForm.ProgressBar.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
         Me.Cursor = Cursors.Arrow
         Return FlagConn
     End Function

@@ -39,6 +39,21 @@ Public Class ChartAndPrintTests
     End Sub
 
     <Fact>
+    Public Sub LastDataFieldSetsBothLabelFormatAndPrecision()
+        Dim main = StartMain()
+        Dim doc = ConnectedDocument(main, "Select Region, Amount, Amount As Twice From Sales")
+        doc.MoveNext()
+        ' Amount as Integer, then Twice with no format: the chart labels take Twice's General.
+        doc.ColumnsSettings.Rows(1)(2) = CByte(DevExpress.XtraPivotGrid.PivotArea.DataArea)
+        doc.ColumnsSettings.Rows(1)("CellFormatType") = 4
+        doc.ColumnsSettings.Rows(2)(2) = CByte(DevExpress.XtraPivotGrid.PivotArea.DataArea)
+        doc.ActiveTab = 3
+        main.ChartGalleryCheckItem("Bar", True)
+        Assert.Equal(NumericFormat.General, doc.ChartFormat)
+        Assert.Equal(8, doc.ChartPrecision)
+    End Sub
+
+    <Fact>
     Public Sub RibbonChartOptionsReachTheDocumentAndSurviveAReload()
         Dim main = StartMain()
         Dim doc = BuiltDocument(main)

@@ -12,16 +12,22 @@ Public Class DocumentTests
     Public Sub NewConnectionGoesThroughDataLinkDialogToOdbc()
         Dim main = StartMain()
         Dim doc = NewDocument(main)
+        Dim typed = "Provider=SQLOLEDB;Data Source=x"
         Watcher.OnForm = Sub(f)
-                             f.Controls("ConnectionStringBox").Text = "Provider=MSDASQL.1;Data Source=SoftKuB2Test"
+                             f.Controls("ConnectionStringBox").Text = typed
                              CType(f.Controls("OKButton"), Button).PerformClick()
                          End Sub
+        ' A string that fails to open says why and leaves no "Making Connection..." behind.
+        main.btnNewConnection.PerformClick()
+        Assert.Single(Watcher.Errors)
+        Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Never, main.ProgressBar.Visibility)
+        typed = "Provider=MSDASQL.1;Data Source=SoftKuB2Test"
         main.btnNewConnection.PerformClick()
         Assert.Equal(TestDsn, doc.ConnectionString)
         Assert.Equal(ConnectionState.Open, doc.ODBCConn.State)
         Assert.Null(doc.MyConn)
         Assert.Equal(TestDsn, doc.ReadParameter("Connection String", ""))
-        Assert.Empty(Watcher.Errors)
+        Assert.Single(Watcher.Errors)
     End Sub
 
     <Fact>
