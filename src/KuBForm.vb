@@ -603,7 +603,6 @@ Partial Public Class KuBForm
 
             FlagConn = True
             RefreshQueryBuilder()
-            MDIForm.ProgressBar.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
 
         Catch ex As Exception
             ExceptionMessageBox.Show(ex)
