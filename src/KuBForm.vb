@@ -1336,6 +1336,7 @@ OutSub:
 
         Catch ex As Exception
             ExceptionMessageBox.Show(ex)
+            MDIForm.ProgressBar.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
             Me.Cursor = Cursors.Arrow
         End Try
         Return FlagConnRef

@@ -57,6 +57,11 @@ Public Class DocumentTests
         main.btnConnectionRefresh.PerformClick()
         Assert.Single(Watcher.Messages)
         Assert.True(offered)
+        ' An OLE DB string that cannot open gives the error box and clears the status.
+        doc.ConnectionString = "Provider=SQLOLEDB;Data Source=x"
+        main.btnConnectionRefresh.PerformClick()
+        Assert.Single(Watcher.Errors)
+        Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Never, main.ProgressBar.Visibility)
     End Sub
 
     <Fact>
