@@ -553,6 +553,8 @@ Partial Public Class KuBForm
             ' A cancelled dialog returns False and leaves the current connections untouched.
             If Not dl.PromptEdit(TemplateConnection) Then Exit Function
 
+            If Not MyConn Is Nothing Then MyConn.Close()
+            If Not ODBCConn Is Nothing Then ODBCConn.Close()
             MyConn = Nothing
             ODBCConn = Nothing
 
@@ -706,10 +708,12 @@ Partial Public Class KuBForm
         ' Document was changed. Save the document?
         Try
             If IsKuBSetDirty() Then
-                ' Yes saves and closes, No closes without saving, and Cancel keeps the form open.
+                ' Yes saves and closes, No closes without saving, and Cancel keeps the form open, as
+                ' does a save that was cancelled or failed.
                 Select Case MsgBox("Document was changed. Save the document?", MsgBoxStyle.YesNoCancel)
                     Case MsgBoxResult.Yes
                         Me.Save()
+                        e.Cancel = IsKuBSetDirty()
                     Case MsgBoxResult.Cancel
                         e.Cancel = True
                         Exit Sub
@@ -1179,12 +1183,13 @@ OutFromExecuteFunct:
             ' Only reached on full success. Every GoTo OutSub path returns False.
             MessageReturn = True
 
-' The Finally block below hides the progress item, closes the wait dialog and restores the cursor
-' on every path, including exceptions.
+' The Finally block below closes the reader, hides the progress item, closes the wait dialog and
+' restores the cursor on every path, including exceptions.
 OutSub:
         Catch ex As Exception
             ExceptionMessageBox.Show(ex)
         Finally
+            If Not DR Is Nothing Then DR.Close()
             MDIForm.ProgressBar.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
             CloseWaitDialog()
             Me.Cursor = Cursors.Arrow
@@ -1293,6 +1298,8 @@ OutSub:
 
             Me.Cursor = Cursors.WaitCursor
 
+            If Not MyConn Is Nothing Then MyConn.Close()
+            If Not ODBCConn Is Nothing Then ODBCConn.Close()
             MyConn = Nothing
             ODBCConn = Nothing
 
@@ -1403,7 +1410,7 @@ OutSub:
         ' Requires an open MDIForm, because GetMdiForm returns Nothing otherwise. The vertical
         ' position adds this form's and the MDI form's offsets and the ribbon height to the cell's
         ' bottom edge.
-        Dim pp As New Point(e.Bounds.Left + 8, e.Bounds.Bottom - Me.Top + mdi.Top + mdi.Ribbon.Height - 2)
+        Dim pp As New Point(e.Bounds.Left + 8, e.Bounds.Bottom + Me.Top + mdi.Top + mdi.Ribbon.Height - 2)
 
 
         ' Clamped so the whole form fits inside the primary screen's working area.
@@ -1465,13 +1472,13 @@ OutSub:
             Dim Ct As PivotGridField = e.Field
 
             ' Filter rows are keyed by the field's Caption, not its FieldName.
-            FilterSettings.DefaultView.RowFilter = "field_name='" + Ct.Caption + "'"
+            FilterSettings.DefaultView.RowFilter = "field_name='" + Ct.Caption.Replace("'", "''") + "'"
 
             'Delete filters using filters
             Dim ci As Integer
 
-            ' Rows are collected first and removed only after the RowFilter is cleared, so the
-            ' view is not iterated while it shrinks.
+            ' Rows are collected first and deleted only after the RowFilter is cleared, so the
+            ' view is not iterated while it shrinks. Deleted rows count as a change until the save.
             Dim start As Integer = FilterSettings.DefaultView.Count - 1
             Dim toDelete As New List(Of DataRow)()
             For ci = start To 0 Step -1
@@ -1481,7 +1488,7 @@ OutSub:
             FilterSettings.DefaultView.RowFilter = ""
 
             For Each delRow In toDelete
-                FilterSettings.Rows.Remove(delRow)
+                delRow.Delete()
             Next
 
             'Write all included values to DataSet
@@ -1636,16 +1643,13 @@ OutSub:
         If ColumnsSettings Is Nothing Then Return False
         If FilterSettings Is Nothing Then Return False
 
-        KuBSettings.DefaultView.RowStateFilter = DataViewRowState.Added Or DataViewRowState.ModifiedCurrent Or DataViewRowState.Deleted
-        If KuBSettings.DefaultView.Count > 0 Then
+        If KuBSettings.Select("", "", DataViewRowState.Added Or DataViewRowState.ModifiedCurrent Or DataViewRowState.Deleted).Length > 0 Then
             fg = True
         Else
-            ColumnsSettings.DefaultView.RowStateFilter = DataViewRowState.Added Or DataViewRowState.ModifiedCurrent Or DataViewRowState.Deleted
-            If ColumnsSettings.DefaultView.Count > 0 Then
+            If ColumnsSettings.Select("", "", DataViewRowState.Added Or DataViewRowState.ModifiedCurrent Or DataViewRowState.Deleted).Length > 0 Then
                 fg = True
             Else
-                FilterSettings.DefaultView.RowStateFilter = DataViewRowState.Added Or DataViewRowState.ModifiedCurrent Or DataViewRowState.Deleted
-                If FilterSettings.DefaultView.Count > 0 Then
+                If FilterSettings.Select("", "", DataViewRowState.Added Or DataViewRowState.ModifiedCurrent Or DataViewRowState.Deleted).Length > 0 Then
                     fg = True
                 End If
             End If
@@ -1669,11 +1673,11 @@ OutSub:
                 End If
 
             End If
-            ' AcceptChanges runs before writing, so the document counts as clean after a save.
-            KuBSet.AcceptChanges()
             ' The schema is written with the data so column types such as Byte and Int32 come back
             ' on ReadXml.
             KuBSet.WriteXml(SavePath, XmlWriteMode.WriteSchema)
+            ' AcceptChanges runs after writing, so only a written document counts as clean.
+            KuBSet.AcceptChanges()
             My.Settings.DefaultSavePath = System.IO.Path.GetDirectoryName(SavePath)
             My.Settings.Save()
         Catch ex As Exception

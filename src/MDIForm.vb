@@ -97,10 +97,12 @@ Public Class MDIForm
             created = frmKub.CreateNewDocument(NewDocumentName)
         End If
         ' The form gets its MDI parent in both cases but is shown only if loading or creating
-        ' succeeded.
+        ' succeeded; otherwise it is disposed.
         frmKub.MdiParent = Me
         If created Then
             frmKub.Show()
+        Else
+            frmKub.Dispose()
         End If
     End Sub
 
@@ -308,7 +310,7 @@ Public Class MDIForm
         End With
         With GalleryItem24
             .Caption = "FullStackedArea3D"
-            .ImageIndex = 55
+            .ImageIndex = 32
         End With
         With GalleryItem25
             .Caption = "SplineArea3D"

@@ -90,14 +90,22 @@ Public Class CubeTests
     Public Sub TickingFilterValuesRewritesTheFilterSettings()
         Dim main = StartMain()
         Dim doc = BuiltCube(main, PivotSummaryType.Sum)
+        Dim southTicked = False
         Watcher.OnForm = Sub(f)
                              Dim list = f.Controls.OfType(Of CheckedListBox)().Single()
-                             list.SetItemChecked(list.Items.IndexOf("South"), False)
+                             list.SetItemChecked(list.Items.IndexOf("South"), southTicked)
                              f.Controls.OfType(Of Panel)().Single().Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
                          End Sub
         CallHidden(doc.KuB, "ShowFilterDialog", Field(doc, "Region"))
         Assert.Equal({"Region|North"}, doc.FilterSettings.Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & r(1)).ToArray())
         Assert.DoesNotContain("South/2023", Cells(doc).Keys)
+        ' Once saved and checked for changes, clearing the filter drops the saved row and is a change.
+        doc.KuBSet.AcceptChanges()
+        Assert.False(doc.IsDirty)
+        southTicked = True
+        CallHidden(doc.KuB, "ShowFilterDialog", Field(doc, "Region"))
+        Assert.Empty(doc.FilterSettings.Select())
+        Assert.True(doc.IsDirty)
     End Sub
 
     <Fact>
