@@ -996,7 +996,7 @@ OutFromExecuteFunct:
 
                     DV_.Item(0) = KuBData.Columns(k).ColumnName
 
-                    ColumnsSettingsOld.DefaultView.RowFilter = "([Field Name] = '" + KuBData.Columns(k).ColumnName + "')and([Group Interval]=" + CStr(PivotGroupInterval.DateYear) + ")"
+                    ColumnsSettingsOld.DefaultView.RowFilter = "([Field Name] = '" + KuBData.Columns(k).ColumnName.Replace("'", "''") + "')and([Group Interval]=" + CStr(PivotGroupInterval.DateYear) + ")"
 
                     If ColumnsSettingsOld.DefaultView.Count > 0 Then
                         DV_.Item(2) = ColumnsSettingsOld.DefaultView(0).Row(2)
@@ -1022,7 +1022,7 @@ OutFromExecuteFunct:
                     DV_.Item(0) = KuBData.Columns(k).ColumnName
 
 
-                    ColumnsSettingsOld.DefaultView.RowFilter = "([Field Name] = '" + KuBData.Columns(k).ColumnName + "')and([Group Interval]=" + CStr(PivotGroupInterval.DateQuarter) + ")"
+                    ColumnsSettingsOld.DefaultView.RowFilter = "([Field Name] = '" + KuBData.Columns(k).ColumnName.Replace("'", "''") + "')and([Group Interval]=" + CStr(PivotGroupInterval.DateQuarter) + ")"
                     If ColumnsSettingsOld.DefaultView.Count > 0 Then
                         DV_.Item(2) = ColumnsSettingsOld.DefaultView(0).Row(2)
                         DV_.Item(3) = ColumnsSettingsOld.DefaultView(0).Row(3)
@@ -1042,7 +1042,7 @@ OutFromExecuteFunct:
                     DV_ = ColumnsSettings.DefaultView.AddNew()
 
                     DV_.Item(0) = KuBData.Columns(k).ColumnName
-                    ColumnsSettingsOld.DefaultView.RowFilter = "([Field Name] = '" + KuBData.Columns(k).ColumnName + "')and([Group Interval]=" + CStr(PivotGroupInterval.DateMonth) + ")"
+                    ColumnsSettingsOld.DefaultView.RowFilter = "([Field Name] = '" + KuBData.Columns(k).ColumnName.Replace("'", "''") + "')and([Group Interval]=" + CStr(PivotGroupInterval.DateMonth) + ")"
                     If ColumnsSettingsOld.DefaultView.Count > 0 Then
                         DV_.Item(2) = ColumnsSettingsOld.DefaultView(0).Row(2)
                         DV_.Item(3) = ColumnsSettingsOld.DefaultView(0).Row(3)
@@ -1063,7 +1063,7 @@ OutFromExecuteFunct:
                     DV_ = ColumnsSettings.DefaultView.AddNew()
 
                     DV_.Item(0) = KuBData.Columns(k).ColumnName
-                    ColumnsSettingsOld.DefaultView.RowFilter = "([Field Name] = '" + KuBData.Columns(k).ColumnName + "')and([Group Interval]=" + CStr(PivotGroupInterval.DateWeekOfYear) + ")"
+                    ColumnsSettingsOld.DefaultView.RowFilter = "([Field Name] = '" + KuBData.Columns(k).ColumnName.Replace("'", "''") + "')and([Group Interval]=" + CStr(PivotGroupInterval.DateWeekOfYear) + ")"
                     If ColumnsSettingsOld.DefaultView.Count > 0 Then
                         DV_.Item(2) = ColumnsSettingsOld.DefaultView(0).Row(2)
                         DV_.Item(3) = ColumnsSettingsOld.DefaultView(0).Row(3)
@@ -1092,7 +1092,7 @@ OutFromExecuteFunct:
                 DV_ = ColumnsSettings.DefaultView.AddNew()
                 DV_.Item(0) = KuBData.Columns(k).ColumnName
 
-                ColumnsSettingsOld.DefaultView.RowFilter = "([Field Name] = '" + KuBData.Columns(k).ColumnName + "')and([Group Interval]=" + CStr(PivotGroupInterval.Default) + ")"
+                ColumnsSettingsOld.DefaultView.RowFilter = "([Field Name] = '" + KuBData.Columns(k).ColumnName.Replace("'", "''") + "')and([Group Interval]=" + CStr(PivotGroupInterval.Default) + ")"
 
                 If ColumnsSettingsOld.DefaultView.Count > 0 Then
                     DV_.Item(2) = ColumnsSettingsOld.DefaultView(0).Row(2)
