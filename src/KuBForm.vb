@@ -107,10 +107,9 @@ Partial Public Class KuBForm
     ''' Returns the first open MDIForm, or Nothing when none is open.
     ''' </summary>
     Public Shared Function GetMdiForm() As MDIForm
-        Dim firstMdiChild As MDIForm = (From qr In Application.OpenForms
-                                        Where TypeOf qr Is MDIForm).
-                                  FirstOrDefault()
-        Return firstMdiChild
+        Return (From qr In Application.OpenForms
+                Where TypeOf qr Is MDIForm).
+               FirstOrDefault()
     End Function
 
     Private _ConnectionString As String
@@ -352,7 +351,7 @@ Partial Public Class KuBForm
 
 
     Public Function LoadDocument(ByVal LoadPath As String, ByVal autoRun As Boolean) As Boolean
-        Dim FlagLoadEr As Boolean = False
+        Dim FlagLoaded As Boolean = False
         Try
             Me.Text = Path.GetFileNameWithoutExtension(LoadPath)
             Me.Name = Me.Text
@@ -372,20 +371,20 @@ Partial Public Class KuBForm
             KuBSettings = KuBSet.Tables("CubeSettings")
             ColumnsSettings = KuBSet.Tables("ColumnsSettings")
 
-            Dim FilterFounded As Boolean = False
-            Dim InstructionFounded As Boolean = False
+            Dim FilterFound As Boolean = False
+            Dim InstructionFound As Boolean = False
             For i As Integer = 0 To KuBSet.Tables.Count - 1
                 If KuBSet.Tables(i).TableName = "FilterSettings" Then
-                    FilterFounded = True
+                    FilterFound = True
                 End If
 
                 If KuBSet.Tables(i).TableName = "InstructionSettings" Then
-                    InstructionFounded = True
+                    InstructionFound = True
                 End If
 
             Next
 
-            If Not FilterFounded Then
+            If Not FilterFound Then
                 FilterSettings = KuBSet.Tables.Add("FilterSettings")
                 FilterSettings.Columns.Add("field_name", Type.GetType("System.String"))
                 FilterSettings.Columns.Add("filter_value", Type.GetType("System.String"))
@@ -393,7 +392,7 @@ Partial Public Class KuBForm
                 FilterSettings = KuBSet.Tables("FilterSettings")
             End If
 
-            If Not InstructionFounded Then
+            If Not InstructionFound Then
                 InstructionSettings = KuBSet.Tables.Add("InstructionSettings")
                 InstructionSettings.Columns.Add("PictureContent", Type.GetType("System.String"))
                 InstructionSettings.Columns.Add("InstructionText", Type.GetType("System.String"))
@@ -406,13 +405,13 @@ Partial Public Class KuBForm
                 ColumnsSettings.Columns.Remove("field_absolute_index")
             End If
             ' Upgrades older files. Positions 4 and 5 assume exactly four columns existed before.
-            ' Alias defaults to the field name and the group interval to 0.
+            ' Alias defaults to the field name and the group interval to Default.
             If ColumnsSettings.Columns.Count < 6 Then
                 ColumnsSettings.Columns.Add("Alias Name", Type.GetType("System.String"))
                 ColumnsSettings.Columns.Add("Group Interval", Type.GetType("System.Int32"))
                 For i As Integer = 0 To ColumnsSettings.Rows.Count - 1
                     ColumnsSettings.Rows(i).Item(4) = ColumnsSettings.Rows(i).Item(0)
-                    ColumnsSettings.Rows(i).Item(5) = 0
+                    ColumnsSettings.Rows(i).Item(5) = PivotGroupInterval.Default
                 Next
             End If
             ' Position 6 assumes the six-column layout produced above.
@@ -420,7 +419,7 @@ Partial Public Class KuBForm
                 ColumnsSettings.Columns.Add("CellFormatType", Type.GetType("System.Int32"))
 
                 For i As Integer = 0 To ColumnsSettings.Rows.Count - 1
-                    ColumnsSettings.Rows(i).Item(6) = 0
+                    ColumnsSettings.Rows(i).Item(6) = FormatTypeEnum.None
                 Next
             End If
             ' Older files get Sum for every field.
@@ -436,7 +435,7 @@ Partial Public Class KuBForm
             If Not ColumnsSettings.Columns.Contains("CellFormatType") Then
                 ColumnsSettings.Columns.Add("CellFormatType", Type.GetType("System.Int32"))
                 For i As Integer = 0 To ColumnsSettings.Rows.Count - 1
-                    ColumnsSettings.Rows(i).Item("CellFormatType") = 0
+                    ColumnsSettings.Rows(i).Item("CellFormatType") = FormatTypeEnum.None
                 Next
             End If
 
@@ -451,7 +450,7 @@ Partial Public Class KuBForm
 
             ColumnsSettingsOld = ColumnsSettings.Copy
 
-            FlagLoadEr = True
+            FlagLoaded = True
 
             ' The backing fields are set directly, so the chart is not rebuilt here and no chart
             ' parameter is rewritten. Saved values are Boolean.ToString output, which CBool reads
@@ -468,7 +467,7 @@ Partial Public Class KuBForm
 
             ' A failed query still returns True, since the document itself loaded.
             If autoRun Then
-                If Not ExecuteQuery() Then Return FlagLoadEr
+                If Not ExecuteQuery() Then Return FlagLoaded
                 Me.ActiveTab = 3
             End If
 
@@ -476,12 +475,12 @@ Partial Public Class KuBForm
         Catch ex As Exception
             ExceptionMessageBox.Show(ex)
         End Try
-        Return FlagLoadEr
+        Return FlagLoaded
     End Function
 
  
     Public Function CreateNewDocument(ByVal NewName As String) As Boolean
-        Dim FlagCreateEr As Boolean = False
+        Dim FlagCreated As Boolean = False
         Try
             ' A Nothing or empty name returns False before any table is created.
             If NewName Is Nothing Then Exit Function
@@ -533,12 +532,12 @@ Partial Public Class KuBForm
 
             ' Clears the rows added so far, so a new document starts clean.
             KuBSet.AcceptChanges()
-            FlagCreateEr = True
+            FlagCreated = True
 
         Catch ex As Exception
             ExceptionMessageBox.Show(ex)
         End Try
-        Return FlagCreateEr
+        Return FlagCreated
     End Function
 
 
@@ -882,7 +881,7 @@ Partial Public Class KuBForm
         Dim k As Integer
         Dim iColumn As Integer = 0
         Dim FlagRet As Boolean = False
-        Dim MessageReturn As Boolean = False
+        Dim QuerySucceeded As Boolean = False
         Try
             Me.Cursor = Cursors.WaitCursor
             Call OpenLoadingDataDialog()
@@ -986,8 +985,8 @@ OutFromExecuteFunct:
             ColumnsSettingsOld = ColumnsSettings.Copy()
             ColumnsSettings.Clear()
             Dim DV_ As DataRowView
-            Dim Fst_index As Integer = 0
-            Dim Fst_Count As Integer = 0
+            Dim DefaultAreaIndex As Integer = 0
+            Dim DefaultArea As PivotArea = PivotArea.RowArea
             ' Each DateTime column adds four grouped rows (Year, Quarter, Month, Week) before its
             ' own row. Every other column adds one row.
             For k = 0 To KuBData.Columns.Count - 1
@@ -1006,7 +1005,7 @@ OutFromExecuteFunct:
                         DV_.Item("SummaryType") = ColumnsSettingsOld.DefaultView(0).Row("SummaryType")
                     Else
                         DV_.Item(2) = PivotArea.ColumnArea
-                        DV_.Item(3) = Fst_index + 0
+                        DV_.Item(3) = DefaultAreaIndex + 0
                         DV_.Item(4) = "Year of " + KuBData.Columns(k).ColumnName
                         DV_.Item(5) = PivotGroupInterval.DateYear
                         DV_.Item("SummaryType") = PivotSummaryType.Sum
@@ -1031,7 +1030,7 @@ OutFromExecuteFunct:
                         DV_.Item("SummaryType") = ColumnsSettingsOld.DefaultView(0).Row("SummaryType")
                     Else
                         DV_.Item(2) = PivotArea.FilterArea
-                        DV_.Item(3) = Fst_index + 0
+                        DV_.Item(3) = DefaultAreaIndex + 0
                         DV_.Item(4) = "Quarter of " + KuBData.Columns(k).ColumnName
                         DV_.Item(5) = PivotGroupInterval.DateQuarter
                         DV_.Item("SummaryType") = PivotSummaryType.Sum
@@ -1051,7 +1050,7 @@ OutFromExecuteFunct:
                         DV_.Item("SummaryType") = ColumnsSettingsOld.DefaultView(0).Row("SummaryType")
                     Else
                         DV_.Item(2) = PivotArea.ColumnArea
-                        DV_.Item(3) = Fst_index + 1
+                        DV_.Item(3) = DefaultAreaIndex + 1
                         DV_.Item(4) = "Month of " + KuBData.Columns(k).ColumnName
                         DV_.Item(5) = PivotGroupInterval.DateMonth
                         DV_.Item("SummaryType") = PivotSummaryType.Sum
@@ -1072,7 +1071,7 @@ OutFromExecuteFunct:
                         DV_.Item("SummaryType") = ColumnsSettingsOld.DefaultView(0).Row("SummaryType")
                     Else
                         DV_.Item(2) = PivotArea.FilterArea
-                        DV_.Item(3) = Fst_index + 1
+                        DV_.Item(3) = DefaultAreaIndex + 1
                         DV_.Item(4) = "Week of " + KuBData.Columns(k).ColumnName
                         DV_.Item(5) = PivotGroupInterval.DateWeekOfYear
                         DV_.Item("SummaryType") = PivotSummaryType.Sum
@@ -1084,10 +1083,10 @@ OutFromExecuteFunct:
                     ' Worked example for columns [Date, Amount]: Year 0, Quarter 0, Month 1, Week
                     ' 1, Date 4, Amount 5. Where "Field Area Index" is a Byte column, as
                     ' CreateNewDocument defines it, the default index must stay within 0–255.
-                    Fst_index += 4
-                    ' The raw date row that follows gets area value 2; every other new row gets 0.
-                    ' These are stored as numbers, not PivotArea names.
-                    Fst_Count = 2
+                    DefaultAreaIndex += 4
+                    ' The raw date row that follows goes to the filter area; every other new row
+                    ' goes to the row area.
+                    DefaultArea = PivotArea.FilterArea
                 End If
                 DV_ = ColumnsSettings.DefaultView.AddNew()
                 DV_.Item(0) = KuBData.Columns(k).ColumnName
@@ -1104,17 +1103,17 @@ OutFromExecuteFunct:
                 Else
                     ' Defaults apply only when no old row matched this field name with interval
                     ' Default.
-                    DV_.Item(2) = Fst_Count
-                    DV_.Item(3) = Fst_index
+                    DV_.Item(2) = DefaultArea
+                    DV_.Item(3) = DefaultAreaIndex
                     DV_.Item(4) = DV_.Item(0)
-                    DV_.Item(5) = 0
+                    DV_.Item(5) = PivotGroupInterval.Default
                     DV_.Item("CellFormatType") = DevExpress.Utils.FormatType.None
                     DV_.Item("SummaryType") = PivotSummaryType.Sum
                 End If
                 DV_.Item(1) = KuBData.Columns(k).DataType.ToString
                 DV_.EndEdit()
-                Fst_index += 1
-                Fst_Count = 0
+                DefaultAreaIndex += 1
+                DefaultArea = PivotArea.RowArea
 
             Next k
             Dim i_ As Integer = 0
@@ -1181,7 +1180,7 @@ OutFromExecuteFunct:
 
 
             ' Only reached on full success. Every GoTo OutSub path returns False.
-            MessageReturn = True
+            QuerySucceeded = True
 
 ' The Finally block below closes the reader, hides the progress item, closes the wait dialog and
 ' restores the cursor on every path, including exceptions.
@@ -1195,7 +1194,7 @@ OutSub:
             Me.Cursor = Cursors.Arrow
         End Try
 
-        Return MessageReturn
+        Return QuerySucceeded
     End Function
 
     ''' <summary> Build KuB </summary>
@@ -1380,27 +1379,27 @@ OutSub:
         ' The size is restored from user settings and saved again when the form closes.
         _FrmDrillDown.Size = My.Settings.frmDrillDownSize
         'Define Drill form GridControl
-        Dim GrdCoontrl As New GridControl
-        GrdCoontrl.Parent = _FrmDrillDown
-        GrdCoontrl.Dock = DockStyle.None
+        Dim DrillGridControl As New GridControl
+        DrillGridControl.Parent = _FrmDrillDown
+        DrillGridControl.Dock = DockStyle.None
         ''Grid Event Binding
-        GrdCoontrl.DataSource = e.CreateDrillDownDataSource()
-        GrdCoontrl.Dock = DockStyle.Fill
+        DrillGridControl.DataSource = e.CreateDrillDownDataSource()
+        DrillGridControl.Dock = DockStyle.Fill
 
-        Dim Grdview As New Views.Grid.GridView
-        Grdview.GridControl = GrdCoontrl
-        GrdCoontrl.MainView = Grdview
+        Dim DrillGridView As New Views.Grid.GridView
+        DrillGridView.GridControl = DrillGridControl
+        DrillGridControl.MainView = DrillGridView
 
-        Grdview.OptionsSelection.MultiSelect = True
+        DrillGridView.OptionsSelection.MultiSelect = True
         Dim i As Integer
-        For i = 0 To Grdview.Columns.Count - 1
+        For i = 0 To DrillGridView.Columns.Count - 1
             ' 13 is the length of "UnboundColumn". Columns whose caption starts with it are
             ' hidden.
-            If Microsoft.VisualBasic.Left(Grdview.Columns(i).Caption, 13) = "UnboundColumn" Then
-                Grdview.Columns(i).Visible = False
+            If Microsoft.VisualBasic.Left(DrillGridView.Columns(i).Caption, 13) = "UnboundColumn" Then
+                DrillGridView.Columns(i).Visible = False
             End If
-            Grdview.Columns(i).OptionsColumn.AllowEdit = False
-            Grdview.Columns(i).OptionsColumn.AllowFocus = False
+            DrillGridView.Columns(i).OptionsColumn.AllowEdit = False
+            DrillGridView.Columns(i).OptionsColumn.AllowFocus = False
         Next
 
         _FrmDrillDown.StartPosition = Windows.Forms.FormStartPosition.Manual
