@@ -1732,8 +1732,6 @@ OutSub:
         Try
             If KuB.IsPrintingAvailable Then
                 Me.Cursor = Cursors.WaitCursor
-                Dim ps As New PrinterSettingsUsing()
-                ps.UsePaperKind = True
 
                 ' Create a new link using PivotGridControl.
                 Dim link1 As New PrintableComponentLink(New PrintingSystem())
@@ -1768,9 +1766,6 @@ OutSub:
     Public Sub PrintChart()
         Try
             If DE_Chart.IsPrintingAvailable Then
-
-                Dim ps As New PrinterSettingsUsing
-                ps.UsePaperKind = True
 
                 Dim link1 As New Link(New PrintingSystem())
 

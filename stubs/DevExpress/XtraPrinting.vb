@@ -51,10 +51,6 @@ Namespace DevExpress.XtraPrinting
         ZoomOut
     End Enum
 
-    Public Class PrinterSettingsUsing
-        Public Property UsePaperKind As Boolean
-    End Class
-
     ''' <summary>Paper, orientation and margins; all sizes in hundredths of an inch, drawn as one pixel each.</summary>
     Public Class XtraPageSettings
         Public Property PaperKind As Drawing.Printing.PaperKind = Drawing.Printing.PaperKind.A4
