@@ -151,7 +151,7 @@ Public Class MDIForm
             AddHandler arMRUList.LabelClicked, AddressOf Me.OnLabelClicked
             InitMostRecentFiles(arMRUList)
             Me.RibbonControl1.ForceInitialize()
-            IsExamples()
+            InitExamples()
             startParam = My.Application.CommandLineArgs
             ' The help file is attached only if helpkub.chm exists in the application folder.
             ' Without it, F1 has no file to open.
@@ -159,7 +159,7 @@ Public Class MDIForm
             Me.Width = My.Settings.MDIWidth
             Me.Height = My.Settings.MDIHeight
             ' The size is applied first so it becomes the restore size when the saved state is
-            ' Maximized. The state is stored as an Integer by frmMain_FormClosing.
+            ' Maximized. The state is stored as an Integer by MDIForm_FormClosing.
             Me.WindowState = CType(My.Settings.MDIWindowsState, System.Windows.Forms.FormWindowState)
             Me.Visible = True
             ' The evaluation check runs again after the registration dialog. The ribbon is
@@ -396,7 +396,7 @@ Public Class MDIForm
         GalleryItemGroup6.Items.AddRange(New DevExpress.XtraBars.Ribbon.GalleryItem() {GalleryItem38, GalleryItem39, GalleryItem40, GalleryItem41})
     End Sub
 
-    Private Sub IsExamples()
+    Private Sub InitExamples()
         Dim i As Integer
         Dim ex As Exception
         Dim Examples() As String
@@ -419,7 +419,7 @@ Public Class MDIForm
                 If Examples.Length > 5 Then iMax = 4
                 For i = iMin To iMax
                     grpSamples.ItemLinks(i).Item.Visibility = DevExpress.XtraBars.BarItemVisibility.Always
-                    ' The caption is the file name without extension. btnSample1_ItemClick
+                    ' The caption is the file name without extension. btnSample_ItemClick
                     ' rebuilds the path from it, so "Sales.sfcb" shows as "Sales" and opens
                     ' StartupPath\Examples\Sales.sfcb.
                     grpSamples.ItemLinks(i).Item.Caption = System.IO.Path.GetFileNameWithoutExtension(Examples(i))
@@ -499,7 +499,6 @@ Public Class MDIForm
                 ' would throw here, and the handler's Catch would report it.
                 Dim frmKub As KuBForm = Me.ActiveMdiChild
                 frmKub.PrintKuB()
-                frmKub = Nothing
             End If
 
         Catch ex As Exception
@@ -513,7 +512,6 @@ Public Class MDIForm
             Me.Cursor = Cursors.WaitCursor
             Dim frmKub As KuBForm = Me.ActiveMdiChild
             frmKub.Save()
-            frmKub = Nothing
         Catch ex As Exception
             ExceptionMessageBox.Show(ex)
         End Try
@@ -526,23 +524,22 @@ Public Class MDIForm
             Me.Cursor = Cursors.WaitCursor
             Dim frmKub As KuBForm = Me.ActiveMdiChild
             frmKub.SaveAs()
-            frmKub = Nothing
         Catch ex As Exception
             ExceptionMessageBox.Show(ex)
         End Try
         Me.Cursor = Cursors.Arrow
     End Sub
 
-    Private Sub iExit_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnExit.ItemClick
+    Private Sub btnExit_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnExit.ItemClick
         Me.Close()
     End Sub
 
-    Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub MDIForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 
 
     End Sub
 
-    Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub MDIForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         SaveMostRecentFiles(arMRUList)
         ' The window state is stored as an Integer and cast back to FormWindowState in
         ' MDIForm_Load.
@@ -579,7 +576,7 @@ Public Class MDIForm
         ''' in the container panel. Each label's Tag is the full path, which is the lookup key; its
         ''' Text is only the file name.
         ''' </summary>
-        Dim imgUncheked As System.Drawing.Image
+        Dim imgUnchecked As System.Drawing.Image
 
         'Events
         Public Event LabelClicked As EventHandler
@@ -588,7 +585,7 @@ Public Class MDIForm
         Public Sub New(ByVal cont As DevExpress.XtraEditors.PanelControl, ByVal iChecked As System.Drawing.Image, ByVal iUnchecked As System.Drawing.Image)
             MyBase.New()
             imgChecked = iChecked
-            imgUncheked = iUnchecked
+            imgUnchecked = iUnchecked
             container = cont
         End Sub
 
@@ -637,7 +634,7 @@ Public Class MDIForm
                 label.Checked = checked
                 label.AutoHeight = True
                 label.Dock = DockStyle.Top
-                label.Image = imgUncheked
+                label.Image = imgUnchecked
                 label.SelectedImage = imgChecked
 
                 ' Handle the LabelClick event for each label
@@ -788,7 +785,6 @@ Public Class MDIForm
             Me.Cursor = Cursors.WaitCursor
             Dim frmKub As KuBForm = Me.ActiveMdiChild
             frmKub.ConnectionRefresh()
-            frmKub = Nothing
         Catch ex As Exception
             ExceptionMessageBox.Show(ex)
         End Try
@@ -801,14 +797,13 @@ Public Class MDIForm
             If (Not Me.ActiveMdiChild Is Nothing) Then
                 Dim frmKub As KuBForm = Me.ActiveMdiChild
                 frmKub.CreateConnection()
-                frmKub = Nothing
             End If
         Catch ex As Exception
             ExceptionMessageBox.Show(ex)
         End Try
     End Sub
 
-    Private Sub btnCaramel_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnBlue.ItemClick, btnCaramel.ItemClick, btnOfficeBlue.ItemClick, btnOfficeBlack.ItemClick, btnOfficeSilver.ItemClick, btnOfficePink.ItemClick, btnMoneyTwins.ItemClick, btnLilian.ItemClick, btnOfficeGreen.ItemClick, btnBlack.ItemClick, btniMaginary.ItemClick, btnAsphalt.ItemClick
+    Private Sub btnTheme_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnBlue.ItemClick, btnCaramel.ItemClick, btnOfficeBlue.ItemClick, btnOfficeBlack.ItemClick, btnOfficeSilver.ItemClick, btnOfficePink.ItemClick, btnMoneyTwins.ItemClick, btnLilian.ItemClick, btnOfficeGreen.ItemClick, btnBlack.ItemClick, btniMaginary.ItemClick, btnAsphalt.ItemClick
         ' Same behaviour as ThemeChanged, for the theme buttons created in the designer.
         defaultLookAndFeel1.LookAndFeel.SkinName = e.Item.Caption
         My.Settings.Theme = defaultLookAndFeel1.LookAndFeel.SkinName
@@ -1022,7 +1017,6 @@ Public Class MDIForm
             If (Not Me.ActiveMdiChild Is Nothing) Then
                 Dim frmKub As KuBForm = Me.ActiveMdiChild
                 frmKub.PrintChart()
-                frmKub = Nothing
             End If
         Catch ex As Exception
             ExceptionMessageBox.Show(ex)
@@ -1040,8 +1034,8 @@ Public Class MDIForm
         Next
     End Sub
 
-    Private Sub btnSample1_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnSample5.ItemClick, btnSample4.ItemClick, btnSample3.ItemClick, btnSample2.ItemClick, btnSample1.ItemClick
-        ' Rebuilds the example path from the button caption set in IsExamples, and runs the
+    Private Sub btnSample_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnSample5.ItemClick, btnSample4.ItemClick, btnSample3.ItemClick, btnSample2.ItemClick, btnSample1.ItemClick
+        ' Rebuilds the example path from the button caption set in InitExamples, and runs the
         ' document at once (autoRun True).
         CreateNewDocument(Application.StartupPath & "\Examples\" & e.Item.Caption & ".sfcb", True)
     End Sub
@@ -1057,8 +1051,8 @@ Public Class MDIForm
         ' True. The timer is disabled first so this runs only once. Any argument ending in ".sfcb",
         ' in any case, is a document.
         For i = 0 To startParam.Count - 1
-            If startParam.Item(i).ToString.EndsWith(".sfcb", StringComparison.OrdinalIgnoreCase) Then
-                CreateNewDocument(startParam.Item(i).ToString, True)
+            If startParam.Item(i).EndsWith(".sfcb", StringComparison.OrdinalIgnoreCase) Then
+                CreateNewDocument(startParam.Item(i), True)
             End If
         Next
     End Sub
