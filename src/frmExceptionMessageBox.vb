@@ -44,45 +44,45 @@ Public Class frmExceptionMessageBox
     ''' </summary>
     Public Sub SizeForm()
 
-        Dim k As Integer = 0
-        Dim l As Integer = 0
+        Dim clientHeight As Integer = 0
+        Dim clientWidth As Integer = 0
 
         ' Size the form to fit the text and picture.
-        l = lblMessageText.Width + lblMessageText.Left + 4
-        If l < 275 Then l = 275
+        clientWidth = lblMessageText.Width + lblMessageText.Left + 4
+        If clientWidth < 275 Then clientWidth = 275
 
-        Me.ButtonOk.Left = l - Me.ButtonOk.Width - 4
+        Me.ButtonOk.Left = clientWidth - Me.ButtonOk.Width - 4
 
         ' The button sits 4 px below whichever of label and icon ends lower.
         Me.ButtonOk.Top = Math.Max(Me.lblMessageText.Top + Me.lblMessageText.Height + 4, Me.MessagePictureBox.Top + Me.MessagePictureBox.Height + 4)
 
         ' A shadow line with a highlight line one pixel below draws an etched separator.
-        Dim Line1 As New Microsoft.VisualBasic.PowerPacks.ShapeContainer()
+        Dim LineContainer As New Microsoft.VisualBasic.PowerPacks.ShapeContainer()
 
         Dim LineShape2 As Microsoft.VisualBasic.PowerPacks.LineShape
         LineShape2 = New Microsoft.VisualBasic.PowerPacks.LineShape()
         LineShape2.BorderColor = System.Drawing.SystemColors.ButtonShadow
-        Line1.Parent = Me
-        LineShape2.Parent = Line1
+        LineContainer.Parent = Me
+        LineShape2.Parent = LineContainer
         LineShape2.StartPoint = New System.Drawing.Point(0, Me.ButtonOk.Top - 4)
-        LineShape2.EndPoint = New System.Drawing.Point(l, Me.ButtonOk.Top - 4)
+        LineShape2.EndPoint = New System.Drawing.Point(clientWidth, Me.ButtonOk.Top - 4)
 
         Dim LineShape1 As Microsoft.VisualBasic.PowerPacks.LineShape
         LineShape1 = New Microsoft.VisualBasic.PowerPacks.LineShape()
-        Line1.Parent = Me
-        LineShape1.Parent = Line1
+        LineContainer.Parent = Me
+        LineShape1.Parent = LineContainer
         LineShape1.BorderColor = System.Drawing.SystemColors.ButtonHighlight
         LineShape1.StartPoint = New System.Drawing.Point(0, Me.ButtonOk.Top - 3)
-        LineShape1.EndPoint = New System.Drawing.Point(l, Me.ButtonOk.Top - 3)
+        LineShape1.EndPoint = New System.Drawing.Point(clientWidth, Me.ButtonOk.Top - 3)
 
         ' Client height ends 4 px below the lower of button and icon; the toolstrip shares the
         ' button's row.
-        k = Math.Max(Me.ButtonOk.Top + Me.ButtonOk.Height, Me.MessagePictureBox.Top + Me.MessagePictureBox.Height) + 4
+        clientHeight = Math.Max(Me.ButtonOk.Top + Me.ButtonOk.Height, Me.MessagePictureBox.Top + Me.MessagePictureBox.Height) + 4
         Me.ToolStrip1.Top = ButtonOk.Top
-        Me.SetClientSizeCore(l, k)
+        Me.SetClientSizeCore(clientWidth, clientHeight)
     End Sub
 
-    Private Sub frmMessageBox_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub frmExceptionMessageBox_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         If Exception Is Nothing Then
             Me.Close()
         Else

@@ -1,6 +1,6 @@
 Imports SoftKuB2
 
-''' <summary> The main window as the program starts it: ribbon, themes, recent files (J1). </summary>
+''' <summary> The main window as the program starts it: ribbon, themes, recent files. </summary>
 Public Class MainWindowTests
     Inherits ProgramTest
 
