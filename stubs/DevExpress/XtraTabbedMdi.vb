@@ -37,6 +37,7 @@ Namespace DevExpress.XtraTabbedMdi
         ''' <summary>
         ''' The strip shrinks the parent's MDI client area, being docked next to it. Mono also changes the
         ''' active child (Ctrl+F6, closing) without MdiChildActivate, so the parent is checked when idle too.
+        ''' Mono raises Idle on every thread with a message loop (the wait form's too); only the parent's thread checks.
         ''' </summary>
         Public Property MdiParent As Form
             Get
@@ -59,7 +60,7 @@ Namespace DevExpress.XtraTabbedMdi
 
         ''' <summary>Keeps the buttons in step with the shown children (in opening order), their titles and the active one.</summary>
         Private Sub Check(ByVal sender As Object, ByVal e As EventArgs)
-            If _parent Is Nothing Then Return
+            If _parent Is Nothing OrElse _parent.InvokeRequired Then Return
             If _parent.IsDisposed Then
                 RemoveHandler Application.Idle, AddressOf Check
                 Return
